@@ -1,0 +1,53 @@
+Partial Class frm1Files
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents ButtonFile As System.Windows.Forms.Button
+    Friend WithEvents ButtonFolder As System.Windows.Forms.Button
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents ComboBoxExtension As System.Windows.Forms.ComboBox
+    Friend WithEvents ButtonExtensionLoad As System.Windows.Forms.Button
+    Friend WithEvents ButtonExtensionSave As System.Windows.Forms.Button
+    Friend WithEvents ConMenu_FileTssOpen As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ConMenu_FileRelationOpen As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ConMenu_FileNotePadOpen As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ConMenu_FileUserApp1Open As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator_01 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ButtonClear As System.Windows.Forms.Button
+    Friend WithEvents LabelFileList As System.Windows.Forms.Label
+    Public WithEvents LabelFileCount As System.Windows.Forms.Label
+    Friend WithEvents TssBar_Panel As System.Windows.Forms.Panel
+    Friend WithEvents TssBar_LabelEncMode As System.Windows.Forms.Label
+    Friend WithEvents TssBar_LabelTextEnc As System.Windows.Forms.Label
+    Friend WithEvents TssBar_ButtonNext As System.Windows.Forms.Button
+    Friend WithEvents TssBar_ButtonHelp As System.Windows.Forms.Button
+    Friend WithEvents TssBar_ButtonBack As System.Windows.Forms.Button
+    Friend WithEvents TssBar_ButtonSetting As System.Windows.Forms.Button
+    Friend WithEvents TssBar_LabelComment1 As System.Windows.Forms.Label
+    Friend WithEvents CheckedListBoxOption As System.Windows.Forms.CheckedListBox
+    Friend WithEvents ButtonRestoration As System.Windows.Forms.Button
+    Friend WithEvents ButtonBackup As System.Windows.Forms.Button
+    Friend WithEvents ConMenu_FolderOpen As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator_02 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ConMenu_BakFileTssOpen As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ConMenu_BakFileRelationOpen As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ConMenu_BakFileNotePadOpen As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ConMenu_BakFileUserApp1Open As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator_03 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ConMenu_AllBackup As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ConMenu_SelectBackup As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator_05 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ConMenu_AllRestoration As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ConMenu_SelectRestoration As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator_06 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ConMenu_Export As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator_08 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ConMenu_SelectListClear As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ConMenu_BakFileUserApp2Open As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ConMenu_FileUserApp2Open As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ButtonSpecialOperation As System.Windows.Forms.Button
+    Friend WithEvents LabelBate As System.Windows.Forms.Label
+    Private WithEvents ContextMenuStripFile As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents ToolStripSeparator_09 As Windows.Forms.ToolStripSeparator
+    Friend WithEvents ConMenu_ChkAllOn As Windows.Forms.ToolStripMenuItem
+End Class

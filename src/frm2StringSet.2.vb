@@ -1,0 +1,4 @@
+Partial Public Class frm2StringSet
+    Inherits System.Windows.Forms.Form
+
+End Class

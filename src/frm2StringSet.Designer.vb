@@ -1,0 +1,101 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()>
+Partial Class frm2StringSet
+    Inherits System.Windows.Forms.Form
+
+    'Windows フォーム デザイナーで必要です。
+    Private components As System.ComponentModel.IContainer
+
+    Friend WithEvents SplitContainerMain As SplitContainer
+    Friend WithEvents SplitContainerRight As SplitContainer
+    Friend WithEvents SplitContainerRightUpDown As SplitContainer
+    Friend WithEvents GroupBoxList As GroupBox
+    Friend WithEvents GroupBoxSubst As GroupBox
+    Friend WithEvents ComboBoxTextList As ComboBox
+    Friend WithEvents ListViewPattern As ListView
+    Friend WithEvents ButtonTextListRename As Button
+    Friend WithEvents ButtonTextListDelete As Button
+    Friend WithEvents ButtonTextListMake As Button
+    Friend WithEvents ComboBoxType As ComboBox
+    Friend WithEvents Label3 As Label
+    Friend WithEvents GroupBoxSearc As GroupBox
+    Friend WithEvents CheckedListBoxSearch As CheckedListBox
+    Friend WithEvents LabelSearchCount As Label
+    Friend WithEvents LabelSubstCount As Label
+    Friend WithEvents CheckedListBoxSubst As CheckedListBox
+    Friend WithEvents ButtonTextListCopy As Button
+    Friend WithEvents ButtonSearchClear As Button
+    Friend WithEvents ButtonSearchReload As Button
+    Friend WithEvents ButtonSearchLoad As Button
+    Friend WithEvents ButtonSubstClear As Button
+    Friend WithEvents ButtonSubstReload As Button
+    Friend WithEvents ButtonSubstLoad As Button
+    Friend WithEvents ButtonPatternDown As Button
+    Friend WithEvents ButtonPatternUp As Button
+    Friend WithEvents TextBoxComment As TextBox
+    Friend WithEvents Label6 As Label
+    Friend WithEvents ButtonSearchHojyo As Button
+    Friend WithEvents ButtonSubstHojyo As Button
+    Friend WithEvents ButtonPatternDelete As Button
+    Friend WithEvents ButtonPatternNew As Button
+    Friend WithEvents TssBar_Panel As Panel
+    Friend WithEvents TssBar_ButtonSetting As Button
+    Friend WithEvents TssBar_ButtonNext As Button
+    Friend WithEvents TssBar_ButtonHelp As Button
+    Friend WithEvents TssBar_ButtonBack As Button
+    Friend WithEvents TssBar_LabelComment2 As Label
+    Friend WithEvents TssBar_LabelEncMode As Label
+    Friend WithEvents TssBar_LabelTextEnc As Label
+    Friend WithEvents CheckedListBoxEnhanc As CheckedListBox
+    Friend WithEvents ComboBoxEnhanc As ComboBox
+    Friend WithEvents LabelEnhanc As Label
+    Friend WithEvents SplitContainer1 As SplitContainer
+    Friend WithEvents GroupBoxTest As GroupBox
+    Friend WithEvents LabelTestCount As Label
+    Friend WithEvents ButtonTestRun_EditPattern As Button
+    Friend WithEvents ButtonTestRun_AllPattern As Button
+    Friend WithEvents ButtonTestClear As Button
+    Friend WithEvents ButtonTestReload As Button
+    Friend WithEvents ButtonTestLoad As Button
+    Friend WithEvents GroupBoxTestAns As GroupBox
+    Friend WithEvents LabelTestAnsCount As Label
+    Friend WithEvents ButtonOpen As Button
+    Friend WithEvents ComboBoxOpen As ComboBox
+    Friend WithEvents ComboBoxBinCp As ComboBox
+    Friend WithEvents ComboBoxBinSearch As ComboBox
+    Friend WithEvents ComboBoxBinSubst As ComboBox
+    Friend WithEvents Label1 As Label
+    Friend WithEvents ComboBoxTestAnsCP As ComboBox
+    Friend WithEvents CheckedListBoxPattern As CheckedListBox
+    Friend WithEvents ButtonPatternCopyPaste_Insert As Button
+    Friend WithEvents ButtonPatternCopyPaste_Copy As Button
+    Friend WithEvents Label5 As Label
+    Friend WithEvents ContextMenuStripPattern As ContextMenuStrip
+    Friend WithEvents ToolStrip_RowInsert As ToolStripMenuItem
+    Friend WithEvents ToolStrip_RowCopy As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator1 As ToolStripSeparator
+    Friend WithEvents ToolStrip_RowDelete As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator2 As ToolStripSeparator
+    Friend WithEvents ToolStrip_PatternCopy As ToolStripMenuItem
+    Friend WithEvents ToolStrip_PatternInsert As ToolStripMenuItem
+    Friend WithEvents ToolStrip_PatternUpdate As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator3 As ToolStripSeparator
+    Friend WithEvents ToolStrip_PatternExp As ToolStripMenuItem
+    Friend WithEvents ToolStrip_PatternImp As ToolStripMenuItem
+    Friend WithEvents ButtonPatternCopyPaste_Update As Button
+    Friend WithEvents ToolStrip_PatternCopyOne As ToolStripMenuItem
+    Friend WithEvents ToolStrip_UNDO As ToolStripMenuItem
+    Friend WithEvents ToolStrip_REDO As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator4 As ToolStripSeparator
+    Friend WithEvents Label2 As Label
+    Friend WithEvents Label7 As Label
+    Friend WithEvents Label9 As Label
+    Friend WithEvents Label8 As Label
+    Friend WithEvents Label4 As Label
+    Friend WithEvents LabelHistoryCount As Label
+    Friend WithEvents Label10 As Label
+    Friend WithEvents TextBoxSearch As TextBoxEnterMark
+    Friend WithEvents TextBoxSubst As TextBoxEnterMark
+    Private ToolTip_Files_LastSubItem As ListViewItem.ListViewSubItem
+    Friend WithEvents TextBoxTest As TextBoxEnterMark
+    Friend WithEvents TextBoxTestAns As TextBoxEnterMark
+End Class

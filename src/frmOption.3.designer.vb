@@ -1,0 +1,53 @@
+Partial Class frmOption
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents ButtonFinalBGM As System.Windows.Forms.Button
+    Friend WithEvents ButtonRclickUserApp2 As System.Windows.Forms.Button
+    Friend WithEvents ButtonRclickUserApp1 As System.Windows.Forms.Button
+    Friend WithEvents TextBoxFinalBGM As System.Windows.Forms.TextBox
+    Friend WithEvents Label30 As System.Windows.Forms.Label
+    Friend WithEvents TextBoxRclickUserApp2 As System.Windows.Forms.TextBox
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents TextBoxRclickUserApp1 As System.Windows.Forms.TextBox
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents LabelDPIxy As System.Windows.Forms.Label
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents LabelTitleTime As System.Windows.Forms.Label
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents Label14 As System.Windows.Forms.Label
+    Friend WithEvents ButtonClipCopy As System.Windows.Forms.Button
+    Friend WithEvents GroupBox12 As System.Windows.Forms.GroupBox
+    Friend WithEvents RadioButtonMetaOption4 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButtonMetaOption3 As System.Windows.Forms.RadioButton
+    Friend WithEvents NumericUpDownMetaByte As System.Windows.Forms.NumericUpDown
+    Friend WithEvents Label63 As System.Windows.Forms.Label
+    Friend WithEvents Label16 As System.Windows.Forms.Label
+    Friend WithEvents CheckBoxMetaMode As System.Windows.Forms.CheckBox
+    Friend WithEvents RadioButtonMetaOption2 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButtonMetaOption0 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButtonMetaOption1 As System.Windows.Forms.RadioButton
+    Friend WithEvents ButtonKantan As System.Windows.Forms.Button
+    Friend WithEvents Label13 As System.Windows.Forms.Label
+    Friend WithEvents LinkLabelVector As System.Windows.Forms.LinkLabel
+    Friend WithEvents GroupBox13 As System.Windows.Forms.GroupBox
+    Friend WithEvents ComboBoxIEver As System.Windows.Forms.ComboBox
+    Friend WithEvents LinkLabelQiita As System.Windows.Forms.LinkLabel
+    Friend WithEvents LinkLabelSupport As System.Windows.Forms.LinkLabel
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents ComboBoxCodeJudgmentVer As System.Windows.Forms.ComboBox
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents LinkLabelRalroLin As System.Windows.Forms.LinkLabel
+    Friend WithEvents GroupBox2 As System.Windows.Forms.GroupBox
+    Friend WithEvents ComboBoxBaseFontName As System.Windows.Forms.ComboBox
+    Friend WithEvents Label15 As System.Windows.Forms.Label
+    Friend WithEvents Label11 As System.Windows.Forms.Label
+    Friend WithEvents Label17 As System.Windows.Forms.Label
+    Friend WithEvents TextBoxFontTest As System.Windows.Forms.TextBox
+    Friend WithEvents ComboBoxSearchFontSize As System.Windows.Forms.ComboBox
+    Friend WithEvents ComboBoxPatternListFontSize As System.Windows.Forms.ComboBox
+    Friend WithEvents Label18 As System.Windows.Forms.Label
+    Friend WithEvents Label19 As System.Windows.Forms.Label
+    Friend WithEvents ComboBoxPreviewFontSize As System.Windows.Forms.ComboBox
+    Friend WithEvents LinkLabelMinnano As System.Windows.Forms.LinkLabel
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+End Class
