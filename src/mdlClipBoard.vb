@@ -105,6 +105,9 @@ Module mdlClipBoard
     ''' unquoting and quote collapsing. Each escape code must be non-empty, because String.Replace
     ''' throws on an empty search string.
     ''' </summary>
+    Public Function mdlClipBoard_Paste(ByRef bleClipboardMode As Boolean, ByRef bleRowUpdate As Boolean, ByVal strText As String, ByRef strTitle As String) As Boolean
+        Return False 'PLACEHOLDER (issue 4)
+    End Function
     Public Function mdlClipBoard_Paste_UnESC(ByRef strInputText As String, ByRef strESC_CodeCr As String, ByRef strESC_CodeLf As String, ByRef strESC_CodeTab As String) As String
         '-------------------------------------------------------------------
         '強制改行文字 データ内改行

@@ -1904,4 +1904,7 @@ Module mdlTssEngine
         Return sblRegCnv.ToString
     End Function
 
+    Public Function mdlTssEngine_VerificationStringPatternList12(ByRef strMsg As String, ByRef objFocus As Object, ByRef intRow As Integer, ByRef strBinResult() As String) As Boolean
+        Return True 'PLACEHOLDER (issue 5)
+    End Function
 End Module

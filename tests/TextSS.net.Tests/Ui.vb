@@ -1,0 +1,55 @@
+''' <summary>
+''' Runs test code on one thread that owns every form, as the program's UI thread does: the
+''' default form instances (frm1Files, frm2StringSet...) belong to the thread that made them.
+''' A modal dialog stops that thread; Run then fails instead of waiting on it.
+''' </summary>
+Friend Module Ui
+    Private ReadOnly Work As New Concurrent.BlockingCollection(Of Action)
+    Private ReadOnly UiThread As Threading.Thread = StartThread()
+    Private Started As Boolean = False
+
+    Private Function StartThread() As Threading.Thread
+        Dim t As New Threading.Thread(Sub()
+                                          For Each a As Action In Work.GetConsumingEnumerable()
+                                              a()
+                                          Next
+                                      End Sub)
+        t.SetApartmentState(Threading.ApartmentState.STA)
+        t.IsBackground = True
+        t.Start()
+        Return t
+    End Function
+
+    ''' <summary>Runs the action on the UI thread; its failure fails the test.</summary>
+    Public Sub Run(ByVal action As Action)
+        Dim err As Exception = Nothing
+        Dim done As New Threading.ManualResetEventSlim()
+        Work.Add(Sub()
+                     Try
+                         action()
+                     Catch ex As Exception
+                         err = ex
+                     Finally
+                         done.Set()
+                     End Try
+                 End Sub)
+        If Not done.Wait(TimeSpan.FromMinutes(2)) Then Throw New TimeoutException("The UI thread is held (a modal dialog?)")
+        If err IsNot Nothing Then Throw New Exception(err.Message, err)
+    End Sub
+
+    ''' <summary>The program's main form, started once as the program starts it (Load runs).</summary>
+    Public Function Files() As frm1Files
+        If Not Started Then
+            Started = True
+            Global.TextSS.net.My.MyProject.Forms.frm1Files.Show()
+        End If
+        Return Global.TextSS.net.My.MyProject.Forms.frm1Files
+    End Function
+
+    ''' <summary>A new empty folder for a test's files.</summary>
+    Public Function NewFolder() As String
+        Dim strPath As String = Path.Combine(Path.GetTempPath(), "tss-test-" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(strPath)
+        Return strPath
+    End Function
+End Module
