@@ -18,7 +18,7 @@ Partial Public Class frmOption
     ''' Fills every control from the saved global settings. Errors from any step are reported under
     ''' the process name set on the next line.
     ''' </summary>
-    Public Sub frmOption_Load(sender As Object, e As EventArgs)
+    Public Sub frmOption_Load(sender As Object, e As EventArgs) Handles Me.Load
         frmProcesName = "オプション設定画面の起動"
         Try
             Me.Text = TextSSnet_FormTitle() & " - 設定"
@@ -45,7 +45,7 @@ Partial Public Class frmOption
                 If ComboBoxBaseFontName.Items.IndexOf(G_TssStrRef_FontNames(idx)) = -1 Then
                     ComboBoxBaseFontName.Items.Add(G_TssStrRef_FontNames(idx)) 'フォント名セット
                     If G_TssStrRef_FontNames(idx) = G_TssStr_BaseFont_Name Then
-                        intFontNameSelectedIndex = idx
+                        intFontNameSelectedIndex = ComboBoxBaseFontName.Items.Count - 1
                     End If
                 End If
             Next
@@ -235,7 +235,7 @@ Partial Public Class frmOption
         End Try
     End Sub
 
-    Private Sub frmOption_Resize(sender As Object, e As EventArgs)
+    Private Sub frmOption_Resize(sender As Object, e As EventArgs) Handles Me.Resize
         Try
             Call AllSplitterResize()
         Catch ex As Exception

@@ -148,7 +148,7 @@ Partial Public Class frmOption
 #Region "ウィンドウクローズ"
 
     'フォームを閉じるときのイベント
-    Private Sub frmOption_FormClosing(sender As Object, e As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub frmOption_FormClosing(sender As Object, e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
 
         frmProcesName = "設定値の保存"
         Try
