@@ -172,14 +172,13 @@ Partial Public Class frmOption
             Dim saText(1) As String
 
             '除外するフォルダの画面表示
+            ListViewExclusionFolder.Items.Clear()
             For i = 0 To G_TssStr_ExclusionFolderName.Count - 1
                 saText(0) = ""
                 saText(1) = G_TssStr_ExclusionFolderName(i).ToString
                 ListViewExclusionFolder.Items.Add(New ListViewItem(saText))
                 ' The Run list must have at least as many entries as the name list.
                 If G_TssStr_ExclusionFolderRun(i) = G_TssStr_True Then
-                    ' Items(i) is the row just added only when the list view was empty before this
-                    ' loop.
                     ListViewExclusionFolder.Items(i).Checked = True
                 Else
                     ListViewExclusionFolder.Items(i).Checked = False
@@ -187,6 +186,7 @@ Partial Public Class frmOption
             Next
 
             '除外するファイルの画面表示
+            ListViewExclusionFile.Items.Clear()
             For i = 0 To G_TssStr_ExclusionFileName.Count - 1
                 saText(0) = ""
                 ' Line breaks are stripped and exactly one is appended. For example, "a.txt"
