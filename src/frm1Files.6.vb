@@ -532,6 +532,7 @@ Partial Public Class frm1Files
                                                                                                            G_WaitMT_Max,
                                                                                                            Sub(intF As Integer, plsParallelForState As Tasks.ParallelLoopState)
                                                                                                                ButtonBackupSub(intF, dtmNow, True)
+                                                                                                               Interlocked.Increment(G_WaitMT_Value)
                                                                                                                WaitMessageBox_Multithread(plsParallelForState)
 
                                                                                                            End Sub)
@@ -708,6 +709,7 @@ Partial Public Class frm1Files
                                                                                                            G_WaitMT_Max,
                                                                                                            Sub(intF As Integer, plsParallelForState As Tasks.ParallelLoopState)
                                                                                                                ButtonRestoration_Sub(intF, intMaxCol, True, False)
+                                                                                                               Interlocked.Increment(G_WaitMT_Value)
                                                                                                                WaitMessageBox_Multithread(plsParallelForState)
                                                                                                            End Sub)
                                                                                     End Sub)
