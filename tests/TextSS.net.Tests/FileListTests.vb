@@ -165,6 +165,19 @@ Public Class FileListTests
         Assert.DoesNotContain(".txt;.html", G_TssStr_FileExtensionList.Cast(Of String))
         Assert.DoesNotContain(".txt;.html", f.ComboBoxExtension.Items.Cast(Of String))
     End Sub
+
+    <Fact>
+    Public Sub SettingsMarkedForResetAreDeletedAfterTheCloseSavesThem()
+        Ui.Run(Sub()
+                   Dim strFile As String = mdlFileIO_GetAppPath_Setting() & "\設定情報.tss"
+                   G_TssStr_CannotDeletefile.Add(strFile) ' what Shift+設定 marks
+                   mdlFileIO_UserSetting_Save(Ui.Files()) ' the close saves the settings
+                   Assert.True(File.Exists(strFile))
+                   mdlFileIO_CannotDeletefileToKill() ' then deletes what was marked
+                   G_TssStr_CannotDeletefile.Remove(strFile)
+                   Assert.False(File.Exists(strFile))
+               End Sub)
+    End Sub
 End Class
 
 Friend Module FileList
