@@ -27,7 +27,7 @@ Module mdlClipBoard
 
                     'チェックマーク
                     If intJ = 0 Then
-                        If strText2.ToUpper = "TRUE" Then
+                        If frm2StringSet.ListViewPattern.Items(intI).Checked Then
                             strText2 = "ON"
                         Else
                             strText2 = "OFF"
@@ -101,13 +101,120 @@ Module mdlClipBoard
 
     End Function
     ''' <summary>
+    ''' Reverses mdlClipBoard_Copy: TAB-separated lines back into pattern rows. bleClipboardMode
+    ''' True takes only the columns checked in CheckedListBoxPattern, False all of them.
+    ''' bleRowUpdate True overwrites from row PintUser_PatternSelectIndex down (adding rows at the
+    ''' end when the list runs out), False inserts below that row. Every row is checked first; on
+    ''' a fault the message is shown, the list is left as it was and False is returned.
+    ''' </summary>
+    Public Function mdlClipBoard_Paste(ByRef bleClipboardMode As Boolean, ByRef bleRowUpdate As Boolean, ByVal strText As String, ByRef strTitle As String) As Boolean
+
+        Dim objList As ListView = frm2StringSet.ListViewPattern
+        Dim strESC_CodeCr As String = Gstr_TextSS_String_Virtual_Cr
+        Dim strESC_CodeLf As String = Gstr_TextSS_String_Virtual_Lf
+        Dim strESC_CodeTab As String = "TTTTTextSSnet123Virtual00Z478SSTb"
+
+        '列（Copy と同じ対応：項目0は列0、項目jは列j+1）とヘッダー
+        Dim intSubs As New List(Of Integer)
+        Dim strHead As String = ""
+        For intJ As Integer = 0 To frm2StringSet.CheckedListBoxPattern.Items.Count - 1
+            If frm2StringSet.CheckedListBoxPattern.GetItemChecked(intJ) = True Or bleClipboardMode = False Then
+                Dim intSub As Integer = intJ
+                If intJ >= 1 Then intSub += 1
+                intSubs.Add(intSub)
+                strHead &= IIf(intJ = 0, "チェックボックス", objList.Columns(intSub).Text) & vbTab
+            End If
+        Next
+
+        '二重引用符の中の改行、タブをエスケープコードに置き換える
+        Dim sblText As New StringBuilder
+        Dim bleQuote As Boolean = False
+        For Each chrText As Char In strText
+            If chrText = """"c Then bleQuote = Not bleQuote
+            If bleQuote And chrText = ControlChars.Cr Then
+                sblText.Append(strESC_CodeCr)
+            ElseIf bleQuote And chrText = ControlChars.Lf Then
+                sblText.Append(strESC_CodeLf)
+            ElseIf bleQuote And chrText = ControlChars.Tab Then
+                sblText.Append(strESC_CodeTab)
+            Else
+                sblText.Append(chrText)
+            End If
+        Next
+
+        Dim strLines() As String = Split(sblText.ToString.Replace(vbCrLf, vbLf).Replace(vbCr, vbLf), vbLf)
+        '最後の改行の後は行ではない、ヘッダー行は飛ばす
+        Dim intLast As Integer = UBound(strLines)
+        If strLines(intLast) = "" Then intLast -= 1
+        Dim intFirst As Integer = 0
+        If intLast >= 0 AndAlso strLines(0) = strHead.Substring(0, strHead.Length - 1) Then intFirst = 1
+
+        '貼り付ける行を作り、リストを変える前にすべて確かめる
+        Dim intAnchor As Integer = frm2StringSet.PintUser_PatternSelectIndex
+        Dim strRows As New List(Of String())
+        For intL As Integer = intFirst To intLast
+            Dim intAt As Integer = intAnchor + intL - intFirst
+            Dim strRow() As String = {"ON", "", "通常置換", "", "", "", "", ""}
+            If bleRowUpdate And intAt < objList.Items.Count Then
+                For intSub As Integer = 2 To 7
+                    strRow(intSub) = objList.Items(intAt).SubItems(intSub).Text
+                Next
+                strRow(0) = IIf(objList.Items(intAt).Checked, "ON", "OFF")
+            End If
+
+            Dim strCells() As String = Split(strLines(intL), vbTab)
+            For intK As Integer = 0 To intSubs.Count - 1
+                strRow(intSubs(intK)) = ""
+                If intK <= UBound(strCells) Then strRow(intSubs(intK)) = mdlClipBoard_Paste_UnESC(strCells(intK), strESC_CodeCr, strESC_CodeLf, strESC_CodeTab)
+            Next
+
+            Dim strType As String = ""
+            For Each strTag As String In frm2StringSet.ComboBoxType.Tag
+                If strRow(2) = strTag Then strType = strTag
+            Next
+            Dim intBad As Integer = 2
+            Dim strBad As String = strRow(2)
+            If strType = "特殊変換" Then
+                intBad = 4 : strBad = mdlClipBoard_Paste_OptionDelete(strRow(4), strType)
+                If strBad = "" Then intBad = 6 : strBad = mdlClipBoard_Paste_CodePageDelete(strRow(6))
+            ElseIf strType <> "" Then
+                intBad = 6 : strBad = mdlClipBoard_Paste_OptionDelete(strRow(6), strType)
+                If strBad = "" Then intBad = 7 : strBad = mdlClipBoard_Paste_OptionDelete(strRow(7), strType)
+            End If
+            If strType = "" Or strBad <> "" Then
+                Call mdlClipBoard_Paste_ErrorMsg(intL, "の『" & objList.Columns(intBad).Text & "』に使用できない値があります。" & vbCrLf & strBad, strTitle)
+                Return False
+            End If
+            strRow(2) = strType
+            strRows.Add(strRow)
+        Next
+
+        '挿入は基準行の下へ、上書きは基準行から
+        Dim intIns As Integer = intAnchor
+        For intR As Integer = 0 To strRows.Count - 1
+            Dim intAt As Integer = intAnchor + intR
+            If bleRowUpdate = False Then
+                mdlListView_TextList_DummyLineAddIns(objList, False, intIns)
+                intAt = intIns
+            ElseIf intAt >= objList.Items.Count Then
+                mdlListView_TextList_DummyLineAddIns(objList, True, 0)
+                intAt = objList.Items.Count - 1
+            End If
+            For intSub As Integer = 2 To 7
+                objList.Items(intAt).SubItems(intSub).Text = strRows(intR)(intSub)
+            Next
+            objList.Items(intAt).Checked = (strRows(intR)(0) = "ON")
+            objList.Items(intAt).SubItems(0).Text = objList.Items(intAt).Checked.ToString
+        Next
+
+        Return True
+
+    End Function
+    ''' <summary>
     ''' strInputText is ByRef, so the caller's variable keeps the escape-decoded text from before
     ''' unquoting and quote collapsing. Each escape code must be non-empty, because String.Replace
     ''' throws on an empty search string.
     ''' </summary>
-    Public Function mdlClipBoard_Paste(ByRef bleClipboardMode As Boolean, ByRef bleRowUpdate As Boolean, ByVal strText As String, ByRef strTitle As String) As Boolean
-        Return False 'PLACEHOLDER (issue 4)
-    End Function
     Public Function mdlClipBoard_Paste_UnESC(ByRef strInputText As String, ByRef strESC_CodeCr As String, ByRef strESC_CodeLf As String, ByRef strESC_CodeTab As String) As String
         '-------------------------------------------------------------------
         '強制改行文字 データ内改行

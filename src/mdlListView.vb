@@ -281,7 +281,7 @@ Module mdlListView
     Public Sub mdlListView_TextList_CopyLineAddIns(ByRef objListView As Object, ByVal bleLastLineAdd As Boolean, ByRef intInsLine As Integer)
         Dim strItemPattern(8) As String
 
-        strItemPattern(0) = frm2StringSet.ListViewPattern.SelectedItems(0).SubItems(0).Text
+        strItemPattern(0) = frm2StringSet.ListViewPattern.SelectedItems(0).Checked.ToString
         strItemPattern(1) = frm2StringSet.ListViewPattern.SelectedItems(0).SubItems(1).Text
         strItemPattern(2) = frm2StringSet.ListViewPattern.SelectedItems(0).SubItems(2).Text
         strItemPattern(3) = frm2StringSet.ListViewPattern.SelectedItems(0).SubItems(3).Text
