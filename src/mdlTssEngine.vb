@@ -917,6 +917,58 @@ Module mdlTssEngine
     End Function
 
     ''' <summary>
+    ''' Checks the rules mdlTssEngine_SetStringPatternList has just built, before a test or a run.
+    ''' On a fault it returns False with the message, the text box to focus (Nothing for the check
+    ''' box) and the 1-based list row of the first faulty row. TRstr_StringPatternList2_Result is
+    ''' the binary rules' result array (Nothing when there is no binary rule).
+    ''' </summary>
+    Public Function mdlTssEngine_VerificationStringPatternList12(ByRef strMsg As String, ByRef objFocus As Object, ByRef intRow As Integer, ByRef TRstr_StringPatternList2_Result() As String) As Boolean
+
+        Dim intCount1 As Integer = TRstr_StringPatternList1_Index.Count
+        intRow = 0
+
+        For intCnt As Integer = 0 To intCount1 + TRstr_StringPatternList2_Index.Count - 1
+            Dim intBin As Integer = intCnt - intCount1
+            Dim intLine As Integer = CInt(If(intBin < 0, TRstr_StringPatternList1_Index(intCnt), TRstr_StringPatternList2_Index(intBin)))
+            Dim strErr As String = ""
+            Dim objBox As Object = frm2StringSet.TextBoxSearch
+
+            ' An unchecked row is taken only for a one-row range. The editor's own test and its 次へ
+            ' check run while the editor is shown and may use it; the run screen may not.
+            If frm2StringSet.Visible = False And frm2StringSet.ListViewPattern.Items(intLine - 1).Checked = False Then
+                strErr = TRstr_Error01 : objBox = Nothing
+            ElseIf intBin >= 0 Then
+                If TRstr_StringPatternList2_Result(intBin) <> "" Then
+                    strErr = TRstr_StringPatternList2_Result(intBin)
+                    If strErr.IndexOf("『置換する文字列』") >= 0 Then objBox = frm2StringSet.TextBoxSubst
+                ElseIf TRstr_StringPatternList2_Search(intBin) = "" Then
+                    strErr = TRstr_Error03
+                End If
+            Else
+                Dim strType As String = TRstr_StringPatternList1_Type(intCnt)
+                Dim strSearch As String = TRstr_StringPatternList1_Search(intCnt)
+                Dim strSubstOpt As String = TRstr_StringPatternList1_SubstOpt(intCnt)
+                If strType <> "特殊変換" And strSearch = "" Then
+                    strErr = TRstr_Error02
+                ElseIf strType = "ﾜｲﾙﾄﾞｶｰﾄﾞ" And TRstr_StringPatternList1_SearchOpt(intCnt).IndexOf("[WC単一行]") >= 0 And _
+                       UBound(Split(strSearch.Replace(ControlChars.CrLf, ControlChars.Lf).Replace(ControlChars.Cr, ControlChars.Lf), ControlChars.Lf)) >= 2 Then
+                    strErr = TRstr_Error04
+                ElseIf (strType = "ﾜｲﾙﾄﾞｶｰﾄﾞ" Or strType = "正規表現") And TRstr_StringPatternList1_Subst(intCnt).IndexOf("$") < 0 And _
+                       (strSubstOpt.IndexOf("⇒") >= 0 Or strSubstOpt.IndexOf("[CrLf]") >= 0 Or strSubstOpt.IndexOf("[Cr]") >= 0 Or strSubstOpt.IndexOf("[Lf]") >= 0) Then
+                    strErr = TRstr_Error05 : objBox = frm2StringSet.TextBoxSubst
+                End If
+            End If
+
+            If strErr <> "" And (intRow = 0 Or intLine < intRow) Then
+                strMsg = strErr : objFocus = objBox : intRow = intLine
+            End If
+        Next
+
+        Return intRow = 0
+
+    End Function
+
+    ''' <summary>
     ''' State handed to the MatchEvaluator callbacks for the current rule. Mode 1 inserts the
     ''' replacement text as is; mode 0 recomputes it per match. mintDeleGate_RepCnt counts the
     ''' replacements made. Two text runs at once would overwrite each other's values here.
@@ -1904,7 +1956,4 @@ Module mdlTssEngine
         Return sblRegCnv.ToString
     End Function
 
-    Public Function mdlTssEngine_VerificationStringPatternList12(ByRef strMsg As String, ByRef objFocus As Object, ByRef intRow As Integer, ByRef strBinResult() As String) As Boolean
-        Return True 'PLACEHOLDER (issue 5)
-    End Function
 End Module
