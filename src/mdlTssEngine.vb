@@ -696,22 +696,20 @@ Module mdlTssEngine
 
                         Case "通常置換", "ﾜｲﾙﾄﾞｶｰﾄﾞ", "正規表現", "特殊変換"
 
-                            ' TRreg_StringPatternList1_RegOpt is indexed by
-                            ' intTRstrPatternList_Cnt. That counter counts every checked row
-                            ' of any type (see the increment after End Select), not only text
-                            ' rows.
-                            ReDim Preserve TRreg_StringPatternList1_RegOpt(intTRstrPatternList_Cnt)
+                            ' TRreg_StringPatternList1_RegOpt is indexed like the other List1
+                            ' collections: by the text rule's own position, binary rows excluded.
+                            ReDim Preserve TRreg_StringPatternList1_RegOpt(TRstr_StringPatternList1_Index.Count)
 
-                            TRreg_StringPatternList1_RegOpt(intTRstrPatternList_Cnt) = RegexOptions.None
+                            TRreg_StringPatternList1_RegOpt(TRstr_StringPatternList1_Index.Count) = RegexOptions.None
                             Dim strSearch As String = itiii.SubItems(4).Text
                             Dim strSubst As String = itiii.SubItems(5).Text
                             Dim strSearchOpt As String = itiii.SubItems(6).Text
                             Dim strSubstOpt As String = itiii.SubItems(7).Text
 
-                            mdlTssEngineOption_OptionEx_Set(strSearchOpt, strSubstOpt, TRreg_StringPatternList1_RegOpt(intTRstrPatternList_Cnt), strGetCombo)
+                            mdlTssEngineOption_OptionEx_Set(strSearchOpt, strSubstOpt, TRreg_StringPatternList1_RegOpt(TRstr_StringPatternList1_Index.Count), strGetCombo)
 
                             If G_TssStr_RegexCompiled = G_TssStr_True Then
-                                TRreg_StringPatternList1_RegOpt(intTRstrPatternList_Cnt) += RegexOptions.Compiled
+                                TRreg_StringPatternList1_RegOpt(TRstr_StringPatternList1_Index.Count) += RegexOptions.Compiled
                             End If
 
                             If strGetCombo = "通常置換" Then
@@ -1181,16 +1179,15 @@ Module mdlTssEngine
                         Catch exWC As Exception
 
                             ' Any exception in a wildcard rule is reported with the fixed
-                            ' wildcard message instead of the exception text. The log uses the
-                            ' row number from TRstr_StringPatternList1_Index; strError uses
-                            ' the position among the text rules.
+                            ' wildcard message instead of the exception text. The log and
+                            ' strError use the row number from TRstr_StringPatternList1_Index.
                             Dim err_type As String = "置換処理"
                             Dim strTRstrPatternList_Cnt As String = TRstr_StringPatternList1_Index(intCnt).ToString & "行目"
                             mdlFileIO_ErrorLogSaveReplace("ワイルドカードのパターンが不正です。", err_type, strTRstrPatternList_Cnt)
                             bleLoadTextSave = False
                             TRstr_StringPatternList1_Result(intCnt) = "ワイルドカードのパターンが不正です。"
                             TRstr_StringPatternList1_Finally(intCnt) = "3"
-                            strError = "パターンリストの行：" & (intCnt + 1).ToString & "　" & TRstr_StringPatternList1_Result(intCnt)
+                            strError = "パターンリストの行：" & TRstr_StringPatternList1_Index(intCnt).ToString & "　" & TRstr_StringPatternList1_Result(intCnt)
                             Return False
 
 
@@ -1491,7 +1488,7 @@ Module mdlTssEngine
                 bleLoadTextSave = False
                 TRstr_StringPatternList1_Result(intCnt) = ex.Message
                 TRstr_StringPatternList1_Finally(intCnt) = "3"
-                strError = "パターンリストの行：" & (intCnt + 1).ToString & "　" & ex.Message
+                strError = "パターンリストの行：" & TRstr_StringPatternList1_Index(intCnt).ToString & "　" & ex.Message
                 Return False
 
             End Try
@@ -1602,7 +1599,7 @@ Module mdlTssEngine
             bleLdBin_Save = False
             TRstr_StringPatternList2_Result(intTRstrPatternList_Cnt) = ex.Message
             TRstr_StringPatternList2_Finally(intTRstrPatternList_Cnt) = "3"
-            strError = "パターンリストの行：" & (intTRstrPatternList_Cnt + 1).ToString & "　" & ex.Message
+            strError = "パターンリストの行：" & TRstr_StringPatternList2_Index(intTRstrPatternList_Cnt).ToString & "　" & ex.Message
             Return False
 
         End Try
