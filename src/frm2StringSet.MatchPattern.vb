@@ -300,12 +300,12 @@ Partial Public Class frm2StringSet
         '文字コードがあった場合
         If intGetCodePage > 0 Then
             ' Tag entries are compared as strings with the detected code page. ComboBoxTestAnsCP
-            ' gets the same index, so both combos must list the same code pages in the same order.
+            ' gets the index one further, past its extra first item (Metaﾀｸﾞで判定).
             ' With no match, neither combo changes.
             For intCpIdx As Integer = 0 To Me.ComboBoxBinCp.Items.Count - 1
                 If Me.ComboBoxBinCp.Tag(intCpIdx).ToString = intGetCodePage.ToString Then
                     Me.ComboBoxBinCp.SelectedIndex = intCpIdx
-                    Me.ComboBoxTestAnsCP.SelectedIndex = intCpIdx
+                    Me.ComboBoxTestAnsCP.SelectedIndex = intCpIdx + 1
                     Exit For
                 End If
             Next
@@ -564,7 +564,7 @@ Partial Public Class frm2StringSet
                     For intCpIdx As Integer = 0 To Me.ComboBoxBinCp.Items.Count - 1
                         If Me.ComboBoxBinCp.Tag(intCpIdx).ToString = intGetCodePage.ToString Then
                             Me.ComboBoxBinCp.SelectedIndex = intCpIdx
-                            Me.ComboBoxTestAnsCP.SelectedIndex = intCpIdx
+                            Me.ComboBoxTestAnsCP.SelectedIndex = intCpIdx + 1
                             Exit For
                         End If
                     Next

@@ -136,6 +136,8 @@ Public Class frmAssist
                             frm2StringSet.CheckedListBoxSubst_SelectedIndexChanged(Nothing, Nothing)
                         Else
                             frm2StringSet.CheckedListBoxSubst.SetItemChecked(i, False)
+                            frm2StringSet.CheckedListBoxSubst.SelectedIndex = i
+                            frm2StringSet.CheckedListBoxSubst_SelectedIndexChanged(Nothing, Nothing)
                             ' Copies the index, so ComboBoxBinSubst must list code pages in the
                             ' same order as ComboBoxBinCodeType.
                             frm2StringSet.ComboBoxBinSubst.SelectedIndex = Me.ComboBoxBinCodeType.SelectedIndex
