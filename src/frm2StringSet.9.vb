@@ -49,7 +49,7 @@ Partial Public Class frm2StringSet
             ' The list goes to the Recycle Bin, not a permanent delete, and only error dialogs are
             ' shown. The file name is the combo text plus ".tss" in the user list folder, so the
             ' item text must match the file name exactly.
-            My.Computer.FileSystem.DeleteFile(mdlFileIO_GetAppPath_UserList() & "\" & ComboBoxTextList.Text & ".tss",
+            FileIO.FileSystem.DeleteFile(mdlFileIO_GetAppPath_UserList() & "\" & ComboBoxTextList.Text & ".tss",
                                               FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.SendToRecycleBin)
 
             '削除
