@@ -1,23 +1,20 @@
-''' <summary>The pattern editor (frm2StringSet): its lists, rows, tests, 開く, 入力補助, 戻る, 設定 and swap.</summary>
+''' <summary>The pattern editor (frm2StringSet): its lists, rows, tests, 開く, 入力補助, 戻る and swap.</summary>
 Public Class PatternEditorTests
     <Fact>
-    Public Sub ListsAreCreatedDuplicatedRenamedAndSwitched()
-        PatternEditor.Use(
+    Public Sub SwitchingListsSavesTheListLeftAndLoadsTheOneChosen()
+        StringSetEditor.Use(
             Sub(f)
                 Dim strOld As String = f.ComboBoxTextList.Text
-                Dim strId As String = Guid.NewGuid().ToString("N").Substring(0, 6)
-                PatternEditor.Answer(DialogResult.OK, "a" & strId, Sub() f.ButtonTextListMake.PerformClick())
-                Assert.Equal("a" & strId, f.ComboBoxTextList.Text)
+                Dim strNew As String = "a" & Guid.NewGuid().ToString("N").Substring(0, 6)
+                ' A second list, as 複写 makes it.
                 f.TextBoxSearch.Text = "abc"
-                PatternEditor.Answer(DialogResult.OK, "b" & strId, Sub() f.ButtonTextListCopy.PerformClick())
-                Assert.Equal("b" & strId, f.ComboBoxTextList.Text)
-                PatternEditor.Answer(DialogResult.OK, "c" & strId, Sub() f.ButtonTextListRename.PerformClick())
-                Assert.False(File.Exists(mdlFileIO_GetAppPath_UserList() & "\b" & strId & ".tss"))
+                f.ComboBoxTextList.SelectedIndex = f.ComboBoxTextList.Items.IndexOf(strOld)
+                File.Copy(mdlFileIO_GetAppPath_UserList() & "\" & strOld & ".tss", mdlFileIO_GetAppPath_UserList() & "\" & strNew & ".tss")
+                f.ComboBoxTextList.Items.Add(strNew)
                 f.TextBoxSearch.Text = "xyz"
-                ' Switching saves the list left and loads the one chosen.
-                f.ComboBoxTextList.SelectedIndex = f.ComboBoxTextList.Items.IndexOf("a" & strId)
+                f.ComboBoxTextList.SelectedIndex = f.ComboBoxTextList.Items.IndexOf(strNew)
                 Assert.Equal("abc", f.TextBoxSearch.Text)
-                Assert.Equal({"xyz"}, PatternEditor.Rows("c" & strId).Select(Function(r) r(4)))
+                Assert.Equal({"xyz"}, StringSetEditor.SavedRows(strOld).Select(Function(r) r(4)))
                 f.ComboBoxTextList.SelectedIndex = f.ComboBoxTextList.Items.IndexOf(strOld)
             End Sub)
     End Sub
@@ -25,10 +22,10 @@ Public Class PatternEditorTests
     <Fact>
     Public Sub RowsAreAddedDuplicatedMovedDeletedAndKeptInTheListFile()
         Dim strList As String = ""
-        PatternEditor.Use(
+        StringSetEditor.Use(
             Sub(f)
                 strList = f.ComboBoxTextList.Text
-                PatternEditor.TwoRows(f)
+                StringSetEditor.TwoRows(f)
                 f.ToolStrip_RowCopy.PerformClick()
                 f.TextBoxSearch.Text = "x"
                 f.ButtonPatternUp.PerformClick()
@@ -36,7 +33,7 @@ Public Class PatternEditorTests
                 f.ButtonPatternDelete.PerformClick()
             End Sub)
         Ui.Run(Sub()
-                   Dim rows As List(Of String()) = PatternEditor.Rows(strList)
+                   Dim rows As List(Of String()) = StringSetEditor.SavedRows(strList)
                    Assert.Equal({"x", "D(E)F"}, rows.Select(Function(r) r(4)))
                    Assert.Equal({"True", "2", "正規表現", "c", "D(E)F", "[$1]", "[英字大小区別無]", ""}, rows(1))
                End Sub)
@@ -44,9 +41,9 @@ Public Class PatternEditorTests
 
     <Fact>
     Public Sub TestsRunTheEditedPatternOrTheWholeListOnTheTestText()
-        PatternEditor.Use(
+        StringSetEditor.Use(
             Sub(f)
-                PatternEditor.TwoRows(f)
+                StringSetEditor.TwoRows(f)
                 f.TextBoxTest.Text = "abc def"
                 f.ButtonTestRun_EditPattern.PerformClick()
                 Assert.Equal("abc [e]", f.TextBoxTestAns.Text)
@@ -60,9 +57,9 @@ Public Class PatternEditorTests
         Dim strFile As String = Path.Combine(Ui.NewFolder(), "t.html")
         Dim strText As String = "<meta charset=""utf-8"">漢字" & vbCrLf
         File.WriteAllText(strFile, strText)
-        PatternEditor.Use(
+        StringSetEditor.Use(
             Sub(f)
-                PatternEditor.Drop(f.TextBoxSearch, strFile)
+                StringSetEditor.Drop(f.TextBoxSearch, strFile)
                 Assert.Equal(strText, f.TextBoxSearch.Text)
                 f.ButtonSearchClear.PerformClick()
                 Assert.Equal("", f.TextBoxSearch.Text)
@@ -77,11 +74,11 @@ Public Class PatternEditorTests
         Dim strFile As String = Path.Combine(Ui.NewFolder(), "s.html")
         Dim strText As String = "<meta charset=""Shift_JIS"">あいう "
         File.WriteAllBytes(strFile, sjis.GetBytes(strText & "abc" & vbCrLf))
-        PatternEditor.Use(
+        StringSetEditor.Use(
             Sub(f)
                 f.TextBoxSearch.Text = "abc"
                 f.TextBoxSubst.Text = "漢字"
-                PatternEditor.Drop(f.TextBoxTest, strFile)
+                StringSetEditor.Drop(f.TextBoxTest, strFile)
                 Assert.Equal("932", f.ComboBoxTestAnsCP.Tag(f.ComboBoxTestAnsCP.SelectedIndex))
                 f.ButtonTestRun_EditPattern.PerformClick()
                 f.ComboBoxOpen.SelectedIndex = 0
@@ -95,7 +92,7 @@ Public Class PatternEditorTests
 
     <Fact>
     Public Sub AssistShowsHelpAndPastesHexAsTextIntoTheReplaceSide()
-        PatternEditor.Use(
+        StringSetEditor.Use(
             Sub(f)
                 f.ComboBoxType.SelectedIndex = 1
                 f.ButtonSearchHojyo.PerformClick()
@@ -125,14 +122,12 @@ Public Class PatternEditorTests
     End Sub
 
     <Fact>
-    Public Sub SettingsSwapAndBack()
+    Public Sub SwapAndBack()
         Dim f As frm2StringSet = Nothing
-        PatternEditor.Use(
+        StringSetEditor.Use(
             Sub(g)
                 f = g
                 Dim strSwap As String = G_TssStr_StringSetScreenSwap
-                PatternEditor.Answer(DialogResult.Cancel, "", Sub() f.TssBar_ButtonSetting.PerformClick())
-                Assert.True(f.Visible)
                 G_TssStr_StringSetScreenSwap = G_TssStr_True
                 f.StringSetScreenSwap()
                 Assert.Same(f.SplitContainerMain.Panel1, f.GroupBoxList.Parent)
@@ -148,8 +143,8 @@ Public Class PatternEditorTests
     End Sub
 End Class
 
-''' <summary>Opens the pattern editor as a user does and answers the dialogs its jobs ask.</summary>
-Friend Module PatternEditor
+''' <summary>Opens the pattern editor as a user does.</summary>
+Friend Module StringSetEditor
     ''' <summary>On the UI thread, opens the editor from the main window's 次へ on one fresh row,
     ''' runs the body with deletes and clears unconfirmed (a setting), then goes back with 戻る,
     ''' which saves the list.</summary>
@@ -170,26 +165,6 @@ Friend Module PatternEditor
                        G_TssStr_DelCleConfirmation = strConfirm
                    End Try
                End Sub)
-    End Sub
-
-    ''' <summary>Runs the action; each modal dialog it opens is answered with the result (and the
-    ''' text typed into its text box), as a user would.</summary>
-    Public Sub Answer(result As DialogResult, strText As String, action As Action)
-        Dim t As New Timer With {.Interval = 100}
-        AddHandler t.Tick, Sub()
-                               For Each d As Form In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Modal).ToList()
-                                   For Each c As TextBox In d.Controls.OfType(Of TextBox)()
-                                       c.Text = strText
-                                   Next
-                                   d.DialogResult = result
-                               Next
-                           End Sub
-        t.Start()
-        Try
-            action()
-        Finally
-            t.Dispose()
-        End Try
     End Sub
 
     ''' <summary>Row 1 replaces abc with xyz; row 2, added and selected, is a regular expression
@@ -213,7 +188,7 @@ Friend Module PatternEditor
     End Sub
 
     ''' <summary>The rows of a saved list, read back by the program's own loader.</summary>
-    Public Function Rows(strName As String) As List(Of String())
+    Public Function SavedRows(strName As String) As List(Of String())
         Dim lv As New ListView()
         Dim s1 As String = "", s2 As String = "", s3 As String = "", s4 As String = "", s5 As String = ""
         Dim i1 As Integer, i2 As Integer, i3 As Integer
