@@ -386,7 +386,7 @@ Partial Public Class frm1Files
                         End If
                         ' The original goes to the recycle bin as the backup copy; the new content
                         ' is then written under the same path.
-                        My.Computer.FileSystem.DeleteFile(strFiles(intF), FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.SendToRecycleBin)
+                        FileIO.FileSystem.DeleteFile(strFiles(intF), FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.SendToRecycleBin)
                     End If
                     'ストリームを利用して置換後のファイルを書き込む
                     Using SW As New IO.StreamWriter(strFiles(intF), False, mdlTssEngineOption_UtfBom_GetEncoding(intCodePageB, strBOMflagB))
@@ -424,7 +424,7 @@ Partial Public Class frm1Files
                                     'ReadOnly属性がONの時
                                     Throw New Exception("読取専用ファイルは置換できません。")
                                 End If
-                                My.Computer.FileSystem.DeleteFile(strFiles(intF), FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.SendToRecycleBin)
+                                FileIO.FileSystem.DeleteFile(strFiles(intF), FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.SendToRecycleBin)
                             End If
 
                             'クリアしたのファイルに書き込んでﾊﾞｲﾅﾘファイルを上書き処理する。

@@ -17,6 +17,22 @@ Public Class ReplaceRunTests
     End Sub
 
     <Fact>
+    Public Sub SaveRunThatSendsTheOriginalToTheRecycleBinRewritesTheFile()
+        Ui.Run(Sub()
+                   Dim strFile As String = Path.Combine(Ui.NewFolder(), "r.txt")
+                   File.WriteAllText(strFile, "apple" & vbLf)
+                   ReplaceRun.SetRules({"通常置換", "apple", "pear", "", ""})
+                   G_TssStr_SaveSendToRecycleBin = G_TssStr_True
+                   Try
+                       Assert.Equal("置換完全成功", ReplaceRun.RunFile(strFile, True).SubItems(3).Text)
+                   Finally
+                       G_TssStr_SaveSendToRecycleBin = G_TssStr_False
+                   End Try
+                   Assert.Equal("pear" & vbLf, File.ReadAllText(strFile))
+               End Sub)
+    End Sub
+
+    <Fact>
     Public Sub DryRunShowsTheResultAndChangesNothing()
         Ui.Run(Sub()
                    Dim strFile As String = Path.Combine(Ui.NewFolder(), "b.txt")
