@@ -568,9 +568,9 @@ Partial Public Class frm1Files
         End If
         '項目チェック
         PfrmProcesName = "特殊操作(" & strMesTitle & ")"
-        ' The option form is closed before the run.
+        ' The option form is closed before the run; ButtonSpecialOperation_Click disposes it once
+        ' its ShowDialog returns.
         Call frmSpecialOperation.Close()
-        Call frmSpecialOperation.Dispose()
         System.Windows.Forms.Cursor.Current = Cursors.WaitCursor
         PbleSpecialOperation = True
         Call mdlMain_ScreenWaitTimer(Me, strMesTitle & "処理の実行", True, 0)
@@ -620,6 +620,11 @@ Partial Public Class frm1Files
             'フレームワークのTaskスレッドを作成
             G_TssMultithreadTask = Task.Factory.StartNew(
                                                Sub()
+                                                   Parallel.For(0, G_WaitMT_Max,
+                                                                Sub(intF As Integer, plsParallelForState As ParallelLoopState)
+                                                                    SpecialOperation(intF, True, strMesTitle, strSStrSorce(intF), bleSStrSorce(intF), strTRstrSorce(intF))
+                                                                    WaitMessageBox_Multithread(plsParallelForState)
+                                                                End Sub)
                                                End Sub)
             G_TssMultithreadMode = 0
             G_TssMultithreadFlag = True
@@ -693,6 +698,7 @@ Partial Public Class frm1Files
                                 ' The ByRef parameter writes the new name, with a trailing vbCrLf,
                                 ' back into the caller's array entry for this row.
                                 strUpFiles_FileName = strFilenameC & vbCrLf
+                                G_lvfFileNameSynchronized(G_lvfFileNameSynchronized.IndexOf(strFilenameA)) = strUpFiles_FileName
                             Catch ex As Exception
                                 Call mdlFileIO_ErrorLogSave(ex, "拡張子置換", strUpFiles_FileName)
                                 strState = "置換失敗(" & ex.Message.ToString & ")"

@@ -1,0 +1,94 @@
+''' <summary>Helpers for the special operation tests: a drop on the file list and message boxes closed.</summary>
+Friend Module SpecialOperationUi
+    ''' <summary>Drops the files on the file list as the desktop would (its DragDrop handler adds them).</summary>
+    Public Sub Drop(ByVal files() As String)
+        Dim lv As ListView = Ui.Files().ListViewFiles
+        Dim e As New DragEventArgs(New DataObject(DataFormats.FileDrop, files), 0, 0, 0, DragDropEffects.Copy, DragDropEffects.Copy)
+        GetType(Control).GetMethod("OnDragDrop", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(lv, New Object() {e})
+    End Sub
+
+    ''' <summary>
+    ''' Runs the action while a timer closes each message box it opens (the run's closing message
+    ''' is shown whatever the settings); returns the boxes' titles.
+    ''' </summary>
+    Public Function CloseMessageBoxes(ByVal action As Action) As List(Of String)
+        Dim titles As New List(Of String)
+        Using t As New Timer With {.Interval = 100}
+            AddHandler t.Tick, Sub()
+                                   For Each box As Form In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.GetType().Name = "MessageBoxForm").ToList()
+                                       titles.Add(box.Text)
+                                       box.Close()
+                                   Next
+                               End Sub
+            t.Start()
+            action()
+        End Using
+        Return titles
+    End Function
+End Module
+
+Public Class SpecialOperationTests
+    ''' <summary>
+    ''' 特殊操作 → 拡張子の置換 through SpecialOperation_ReplaceStart, with multi-threading on and off:
+    ''' files and backups renamed, the rows show the new names, the list of names follows (adding
+    ''' the renamed files again adds nothing, DEL removes each renamed row).
+    ''' </summary>
+    <Theory, InlineData(True), InlineData(False)>
+    Public Sub ExtensionReplaceRenamesFilesAndKeepsTheListInStep(ByVal multiThreading As Boolean)
+        Ui.Run(Sub()
+                   Dim f As frm1Files = Ui.Files()
+                   Dim strDir As String = Ui.NewFolder()
+                   Dim files() As String = {"a", "b", "c"}.Select(Function(n) Path.Combine(strDir, n & ".htm")).ToArray()
+                   For Each strFile As String In files
+                       File.WriteAllText(strFile, "<html>" & strFile & "</html>")
+                   Next
+                   Dim saved() As String = {G_TssStr_SubstitutionStartCheck, G_TssStr_DelCleConfirmation, G_TssStr_FilesMultiThreading}
+                   G_TssStr_SubstitutionStartCheck = G_TssStr_False
+                   G_TssStr_DelCleConfirmation = G_TssStr_False
+                   G_TssStr_FilesMultiThreading = If(multiThreading, G_TssStr_True, G_TssStr_False)
+                   Try
+                       SpecialOperationUi.Drop(files)
+                       f.Pint_SpecialOperationMode = 0
+                       f.Pstr_SpecialOperationSpecialOperation = {".htm", ".html", ""}
+                       Dim titles As List(Of String) = SpecialOperationUi.CloseMessageBoxes(
+                           Sub()
+                               f.SpecialOperation_ReplaceStart("拡張子置換")
+                               ' With multi-threading the timer finishes the run once the task ends.
+                               Dim dtmEnd As Date = Date.Now.AddSeconds(30)
+                               Do While G_TssMultithreadFlag AndAlso Date.Now < dtmEnd
+                                   Application.DoEvents()
+                               Loop
+                           End Sub)
+                       ' One box: the run's closing message.
+                       Assert.Equal(1, titles.Count)
+
+                       Dim rows As Func(Of List(Of ListViewItem)) = Function() f.ListViewFiles.Items.Cast(Of ListViewItem)().Where(Function(r) r.SubItems(2).Text.StartsWith(strDir)).ToList()
+                       Assert.Equal(files.Select(Function(x) x & "l" & vbCrLf), rows().Select(Function(r) r.SubItems(2).Text).OrderBy(Function(x) x))
+                       Assert.All(rows(), Sub(r) Assert.Equal("成功", r.SubItems(7).Text))
+                       For Each strFile As String In files
+                           Assert.False(File.Exists(strFile))
+                           Assert.True(File.Exists(strFile & "l.bak"))
+                       Next
+
+                       SpecialOperationUi.Drop(files.Select(Function(x) x & "l").ToArray())
+                       Assert.Equal(3, rows().Count)
+
+                       For Each r As ListViewItem In rows()
+                           f.ListViewFiles.SelectedItems.Clear()
+                           r.Selected = True
+                           ModulePopup_SelectListClear()
+                       Next
+                       Assert.Empty(rows())
+                       Assert.Empty(Directory.GetFiles(strDir, "*.bak"))
+                   Finally
+                       G_TssStr_SubstitutionStartCheck = saved(0)
+                       G_TssStr_DelCleConfirmation = saved(1)
+                       G_TssStr_FilesMultiThreading = saved(2)
+                       ' The run adds a result column, as a replace does; the list's clear removes it.
+                       Do While f.ListViewFiles.Columns.Count > 7
+                           f.ListViewFiles.Columns.RemoveAt(f.ListViewFiles.Columns.Count - 1)
+                       Loop
+                   End Try
+               End Sub)
+    End Sub
+End Class
