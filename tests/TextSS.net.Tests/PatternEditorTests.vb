@@ -1,20 +1,23 @@
 ''' <summary>The pattern editor (frm2StringSet): its lists, rows, tests, 開く, 入力補助, 戻る and swap.</summary>
 Public Class PatternEditorTests
     <Fact>
-    Public Sub SwitchingListsSavesTheListLeftAndLoadsTheOneChosen()
+    Public Sub ListsAreCreatedDuplicatedRenamedAndSwitched()
         StringSetEditor.Use(
             Sub(f)
                 Dim strOld As String = f.ComboBoxTextList.Text
-                Dim strNew As String = "a" & Guid.NewGuid().ToString("N").Substring(0, 6)
-                ' A second list, as 複写 makes it.
+                Dim strId As String = Guid.NewGuid().ToString("N").Substring(0, 6)
+                Ui.Answer(DialogResult.OK, "a" & strId, Sub() f.ButtonTextListMake.PerformClick())
+                Assert.Equal("a" & strId, f.ComboBoxTextList.Text)
                 f.TextBoxSearch.Text = "abc"
-                f.ComboBoxTextList.SelectedIndex = f.ComboBoxTextList.Items.IndexOf(strOld)
-                File.Copy(mdlFileIO_GetAppPath_UserList() & "\" & strOld & ".tss", mdlFileIO_GetAppPath_UserList() & "\" & strNew & ".tss")
-                f.ComboBoxTextList.Items.Add(strNew)
+                Ui.Answer(DialogResult.OK, "b" & strId, Sub() f.ButtonTextListCopy.PerformClick())
+                Assert.Equal("b" & strId, f.ComboBoxTextList.Text)
+                Ui.Answer(DialogResult.OK, "c" & strId, Sub() f.ButtonTextListRename.PerformClick())
+                Assert.False(File.Exists(mdlFileIO_GetAppPath_UserList() & "\b" & strId & ".tss"))
                 f.TextBoxSearch.Text = "xyz"
-                f.ComboBoxTextList.SelectedIndex = f.ComboBoxTextList.Items.IndexOf(strNew)
+                ' Switching saves the list left and loads the one chosen.
+                f.ComboBoxTextList.SelectedIndex = f.ComboBoxTextList.Items.IndexOf("a" & strId)
                 Assert.Equal("abc", f.TextBoxSearch.Text)
-                Assert.Equal({"xyz"}, StringSetEditor.SavedRows(strOld).Select(Function(r) r(4)))
+                Assert.Equal({"xyz"}, StringSetEditor.SavedRows("c" & strId).Select(Function(r) r(4)))
                 f.ComboBoxTextList.SelectedIndex = f.ComboBoxTextList.Items.IndexOf(strOld)
             End Sub)
     End Sub
@@ -143,7 +146,7 @@ Public Class PatternEditorTests
     End Sub
 End Class
 
-''' <summary>Opens the pattern editor as a user does.</summary>
+''' <summary>Opens the pattern editor as a user does and answers the name prompt that no setting avoids.</summary>
 Friend Module StringSetEditor
     ''' <summary>On the UI thread, opens the editor from the main window's 次へ on one fresh row,
     ''' runs the body with deletes and clears unconfirmed (a setting), then goes back with 戻る,

@@ -111,6 +111,7 @@ Friend Module ReplaceRun
         G_TssInt_EncodingMode1_MetaOption = 0
         G_TssInt_EncodingMode1_MetaMode = 0
         G_TssRep_Save = bleSave
+        f.PbleSpecialOperation = False   ' as TssEngine_ReplaceStart starts a replace run
         Dim item As New ListViewItem({"", "", strFile & vbCrLf, "", "", "", ""})
         item.Checked = True
         f.ListViewFiles.Items.Add(item)

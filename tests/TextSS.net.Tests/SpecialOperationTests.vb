@@ -1,4 +1,4 @@
-''' <summary>Helpers for the special operation tests: a drop on the file list and message boxes closed.</summary>
+''' <summary>Helpers for the special operation tests: a drop on the file list.</summary>
 Friend Module SpecialOperationUi
     ''' <summary>Drops the files on the file list as the desktop would (its DragDrop handler adds them).</summary>
     Public Sub Drop(ByVal files() As String)
@@ -7,24 +7,6 @@ Friend Module SpecialOperationUi
         GetType(Control).GetMethod("OnDragDrop", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(lv, New Object() {e})
     End Sub
 
-    ''' <summary>
-    ''' Runs the action while a timer closes each message box it opens (the run's closing message
-    ''' is shown whatever the settings); returns the boxes' titles.
-    ''' </summary>
-    Public Function CloseMessageBoxes(ByVal action As Action) As List(Of String)
-        Dim titles As New List(Of String)
-        Using t As New Timer With {.Interval = 100}
-            AddHandler t.Tick, Sub()
-                                   For Each box As Form In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.GetType().Name = "MessageBoxForm").ToList()
-                                       titles.Add(box.Text)
-                                       box.Close()
-                                   Next
-                               End Sub
-            t.Start()
-            action()
-        End Using
-        Return titles
-    End Function
 End Module
 
 Public Class SpecialOperationTests
@@ -50,7 +32,7 @@ Public Class SpecialOperationTests
                        SpecialOperationUi.Drop(files)
                        f.Pint_SpecialOperationMode = 0
                        f.Pstr_SpecialOperationSpecialOperation = {".htm", ".html", ""}
-                       Dim titles As List(Of String) = SpecialOperationUi.CloseMessageBoxes(
+                       Dim titles As List(Of String) = Ui.Answer(DialogResult.OK, "",
                            Sub()
                                f.SpecialOperation_ReplaceStart("拡張子置換")
                                ' With multi-threading the timer finishes the run once the task ends.

@@ -46,6 +46,27 @@ Friend Module Ui
         Return Global.TextSS.net.My.MyProject.Forms.frm1Files
     End Function
 
+    ''' <summary>Runs the action and answers each modal dialog it opens that no setting avoids (a
+    ''' name prompt, the closing message of a run) as a user would: types strText into its text
+    ''' boxes and gives the result. Returns the dialogs' titles.</summary>
+    Public Function Answer(ByVal result As DialogResult, ByVal strText As String, ByVal action As Action) As List(Of String)
+        Dim titles As New List(Of String)
+        Using t As New Timer With {.Interval = 100}
+            AddHandler t.Tick, Sub()
+                                   For Each d As Form In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Modal).ToList()
+                                       titles.Add(d.Text)
+                                       For Each c As TextBox In d.Controls.OfType(Of TextBox)()
+                                           c.Text = strText
+                                       Next
+                                       d.DialogResult = result
+                                   Next
+                               End Sub
+            t.Start()
+            action()
+        End Using
+        Return titles
+    End Function
+
     ''' <summary>A new empty folder for a test's files.</summary>
     Public Function NewFolder() As String
         Dim strPath As String = Path.Combine(Path.GetTempPath(), "tss-test-" & Guid.NewGuid().ToString("N"))
