@@ -15,6 +15,6 @@ Public Class frmError
     ''' </summary>
     Private Sub ButtonOk_Click(sender As Object, e As EventArgs) Handles ButtonOk.Click
         ' The control box is hidden, so this button is the only way to dismiss the dialog.
-        MyBase.Dispose()
+        Me.Close()
     End Sub
 End Class

@@ -305,6 +305,7 @@ Module mdlMain
             ' If building or showing the dialog fails, a plain MsgBox with the second exception's
             ' details is shown instead.
             frmError.ShowDialog(objForm)
+            frmError.Dispose()
 
         Catch ex1 As Exception
             MsgBox(ex1.Message & vbCrLf & "詳細" & vbCrLf & ex1.ToString, MsgBoxStyle.Exclamation, G_Title & frmProcesName)
