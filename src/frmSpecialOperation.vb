@@ -507,7 +507,7 @@ Public Class frmSpecialOperation
 
         Try
             If (bleGomibako = True) Then
-                My.Computer.FileSystem.DeleteFile(strFileName, FileIO.UIOption.OnlyErrorDialogs, _
+                FileIO.FileSystem.DeleteFile(strFileName, FileIO.UIOption.OnlyErrorDialogs, _
                     FileIO.RecycleOption.SendToRecycleBin)
                 strAddMes = "ゴミ箱に移動"
                 clrMes = Color.Blue

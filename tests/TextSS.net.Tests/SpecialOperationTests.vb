@@ -73,4 +73,35 @@ Public Class SpecialOperationTests
                    End Try
                End Sub)
     End Sub
+
+    ''' <summary>
+    ''' 特殊操作 → バックアップの削除 with ゴミ箱に移動させる (its default): the listed .bak files go,
+    ''' each row says so.
+    ''' </summary>
+    <Fact>
+    Public Sub BackupDeleteSendsTheListedBackupsToTheRecycleBin()
+        Ui.Run(Sub()
+                   Ui.Files()
+                   Dim strDir As String = Ui.NewFolder()
+                   Dim f As New frmSpecialOperation()
+                   f.Show()
+                   Try
+                       For Each strName As String In {"a.htm.bak", "b.htm.bak"}
+                           File.WriteAllText(Path.Combine(strDir, strName), "old")
+                           ' A row as the folder's add lists it: number, path, state.
+                           f.ListViewDir.Items.Add(New ListViewItem({(f.ListViewDir.Items.Count + 1).ToString, Path.Combine(strDir, strName), "", "", "", "", "", ""}))
+                       Next
+                       f.CheckBox1_2.Checked = True
+                       ' The button's click (Mono leaves the tab page of a form shown modeless hidden, so
+                       ' PerformClick would not reach it).
+                       Dim click As Action = Sub() GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f.ButtonRun_1, {EventArgs.Empty})
+                       Assert.Equal(1, Ui.Answer(DialogResult.Yes, "", click).Count)
+                       Assert.Empty(Directory.GetFiles(strDir))
+                       Assert.All(f.ListViewDir.Items.Cast(Of ListViewItem), Sub(r) Assert.Equal("ゴミ箱に移動", r.SubItems(2).Text))
+                   Finally
+                       f.Close()
+                       f.Dispose()
+                   End Try
+               End Sub)
+    End Sub
 End Class
