@@ -1,5 +1,3 @@
-Imports System.Reflection
-
 ''' <summary>
 ''' The main window's file-list jobs (issue 9), run with multi-threading on and off where the job
 ''' has both paths.
@@ -11,8 +9,8 @@ Public Class FileListTests
     End Sub
 
     Private Sub AddFolder(ByVal f As frm1Files, ByVal strDir As String)
-        FileList.Drop(f, strDir)
-        FileList.Drop(f, strDir)
+        Ui.Drop(f.ListViewFiles, strDir)
+        Ui.Drop(f.ListViewFiles, strDir)
         Assert.Equal({"1", "2", "3", "4", "5"}, FileList.Column(f, 1))
         Assert.DoesNotContain(FileList.Column(f, 2), Function(s) s.Contains(".bak"))
         Assert.Equal({"shift_jis (932)", "CrLf"}, FileList.Row(f, "sjis.txt", 5, 6))
@@ -26,14 +24,14 @@ Public Class FileListTests
 
     Private Sub AddWithOptions(ByVal f As frm1Files, ByVal strDir As String)
         G_TssStr_FilesOption_SubFolderAdd = G_TssStr_False
-        FileList.Drop(f, strDir)
+        Ui.Drop(f.ListViewFiles, strDir)
         Assert.Equal(4, f.ListViewFiles.Items.Count)
         f.ButtonClear.PerformClick()
         G_TssStr_FilesOption_SubFolderAdd = G_TssStr_True
         G_TssStr_FilesOption_Exclusion = G_TssStr_True
         G_TssStr_ExclusionFileRun.Add(G_TssStr_True) : G_TssStr_ExclusionFileName.Add("utf16")
         G_TssStr_ExclusionFolderRun.Add(G_TssStr_True) : G_TssStr_ExclusionFolderName.Add("sub\")
-        FileList.Drop(f, strDir)
+        Ui.Drop(f.ListViewFiles, strDir)
         Assert.Equal(3, f.ListViewFiles.Items.Count)
         Assert.Empty(FileList.Row(f, "utf16.txt", 1))
     End Sub
@@ -44,9 +42,9 @@ Public Class FileListTests
     End Sub
 
     Private Sub Sort(ByVal f As frm1Files, ByVal strDir As String)
-        FileList.Drop(f, strDir)
+        Ui.Drop(f.ListViewFiles, strDir)
         For Each blnDown As Boolean In {False, True}
-            FileList.Raise(f.ListViewFiles, "OnColumnClick", New ColumnClickEventArgs(2))
+            Ui.Raise(f.ListViewFiles, "OnColumnClick", New ColumnClickEventArgs(2))
             Dim names() As String = FileList.Column(f, 2)
             Dim sorted() As String = names.OrderBy(Function(s) s, StringComparer.CurrentCulture).ToArray()
             If blnDown Then Array.Reverse(sorted)
@@ -62,7 +60,7 @@ Public Class FileListTests
 
     Private Sub BackupRestore(ByVal f As frm1Files, ByVal strDir As String)
         G_TssStr_FilesOption_AddBackup = G_TssStr_False
-        FileList.Drop(f, strDir)
+        Ui.Drop(f.ListViewFiles, strDir)
         Dim itmOff As ListViewItem = FileList.Find(f, "utf16.txt")
         Dim strOff As String = Path.Combine(strDir, "utf16.txt")
         Dim strOn As String = Path.Combine(strDir, "sjis.txt")
@@ -95,7 +93,7 @@ Public Class FileListTests
     End Sub
 
     Private Sub Clear(ByVal f As frm1Files, ByVal strDir As String)
-        FileList.Drop(f, strDir)
+        Ui.Drop(f.ListViewFiles, strDir)
         Assert.True(File.Exists(Path.Combine(strDir, "sjis.txt.bak")))
         f.ButtonClear.PerformClick()
         Assert.Equal(0, f.ListViewFiles.Items.Count)
@@ -109,7 +107,7 @@ Public Class FileListTests
     End Sub
 
     Private Sub MenuRowsAndChecks(ByVal f As frm1Files, ByVal strDir As String)
-        FileList.Drop(f, strDir)
+        Ui.Drop(f.ListViewFiles, strDir)
         Dim strGone As String = f.ListViewFiles.Items(1).SubItems(2).Text.Replace(vbCrLf, "")
         f.ListViewFiles.Items(1).Selected = True
         f.ConMenu_SelectListClear.PerformClick()
@@ -136,7 +134,7 @@ Public Class FileListTests
             File.WriteAllText(Path.Combine(strDir, "n" & i & ".txt"), "n")
         Next
         G_TssStr_FilesOption_AddBackup = G_TssStr_False
-        FileList.Drop(f, strDir)
+        Ui.Drop(f.ListViewFiles, strDir)
         ' The wait screen's cancel (after its question) sets this flag.
         Using tmr As New System.Windows.Forms.Timer With {.Interval = 1}
             AddHandler tmr.Tick, Sub() If G_WaitMT_Max > 0 Then Gble_WaitBarCansel = True
@@ -223,15 +221,6 @@ Friend Module FileList
             f.ComboBoxExtension.Text = saved(8)
             G_TssInt_EncodingMode = enc(0) : G_TssInt_EncodingMode1_MetaOption = enc(1) : G_TssInt_EncodingMode1_MetaMode = enc(2)
         End Try
-    End Sub
-
-    ''' <summary>Drops paths on the list as the shell does: the control raises its DragDrop.</summary>
-    Public Sub Drop(ByVal f As frm1Files, ParamArray paths() As String)
-        Raise(f.ListViewFiles, "OnDragDrop", New DragEventArgs(New DataObject(DataFormats.FileDrop, paths), 0, 0, 0, DragDropEffects.Copy, DragDropEffects.Copy))
-    End Sub
-
-    Public Sub Raise(ByVal ctl As Control, ByVal strOn As String, ByVal e As EventArgs)
-        ctl.GetType().GetMethod(strOn, BindingFlags.NonPublic Or BindingFlags.Instance, Nothing, {e.GetType()}, Nothing).Invoke(ctl, {e})
     End Sub
 
     ''' <summary>A multi-threaded backup or restore is finished by the wait-bar timer.</summary>

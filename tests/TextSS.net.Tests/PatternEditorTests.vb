@@ -62,7 +62,7 @@ Public Class PatternEditorTests
         File.WriteAllText(strFile, strText)
         StringSetEditor.Use(
             Sub(f)
-                StringSetEditor.Drop(f.TextBoxSearch, strFile)
+                Ui.Drop(f.TextBoxSearch, strFile)
                 Assert.Equal(strText, f.TextBoxSearch.Text)
                 f.ButtonSearchClear.PerformClick()
                 Assert.Equal("", f.TextBoxSearch.Text)
@@ -81,7 +81,7 @@ Public Class PatternEditorTests
             Sub(f)
                 f.TextBoxSearch.Text = "abc"
                 f.TextBoxSubst.Text = "漢字"
-                StringSetEditor.Drop(f.TextBoxTest, strFile)
+                Ui.Drop(f.TextBoxTest, strFile)
                 Assert.Equal("932", f.ComboBoxTestAnsCP.Tag(f.ComboBoxTestAnsCP.SelectedIndex))
                 f.ButtonTestRun_EditPattern.PerformClick()
                 f.ComboBoxOpen.SelectedIndex = 0
@@ -182,12 +182,6 @@ Friend Module StringSetEditor
         f.TextBoxSubst.Text = "[$1]"
         f.CheckedListBoxSearch.SetItemChecked(1, True)
         f.CheckedListBoxSearch.SelectedIndex = 1
-    End Sub
-
-    ''' <summary>Drops a file on a text box as Explorer does.</summary>
-    Public Sub Drop(box As TextBox, strFile As String)
-        Dim e As New DragEventArgs(New DataObject(DataFormats.FileDrop, {strFile}), 0, 0, 0, DragDropEffects.Copy, DragDropEffects.Copy)
-        GetType(Control).GetMethod("OnDragDrop", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(box, {e})
     End Sub
 
     ''' <summary>The rows of a saved list, read back by the program's own loader.</summary>

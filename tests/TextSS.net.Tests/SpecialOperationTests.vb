@@ -1,14 +1,3 @@
-''' <summary>Helpers for the special operation tests: a drop on the file list.</summary>
-Friend Module SpecialOperationUi
-    ''' <summary>Drops the files on the file list as the desktop would (its DragDrop handler adds them).</summary>
-    Public Sub Drop(ByVal files() As String)
-        Dim lv As ListView = Ui.Files().ListViewFiles
-        Dim e As New DragEventArgs(New DataObject(DataFormats.FileDrop, files), 0, 0, 0, DragDropEffects.Copy, DragDropEffects.Copy)
-        GetType(Control).GetMethod("OnDragDrop", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(lv, New Object() {e})
-    End Sub
-
-End Module
-
 Public Class SpecialOperationTests
     ''' <summary>
     ''' 特殊操作 → 拡張子の置換 through SpecialOperation_ReplaceStart, with multi-threading on and off:
@@ -29,7 +18,7 @@ Public Class SpecialOperationTests
                    G_TssStr_DelCleConfirmation = G_TssStr_False
                    G_TssStr_FilesMultiThreading = If(multiThreading, G_TssStr_True, G_TssStr_False)
                    Try
-                       SpecialOperationUi.Drop(files)
+                       Ui.Drop(f.ListViewFiles, files)
                        f.Pint_SpecialOperationMode = 0
                        f.Pstr_SpecialOperationSpecialOperation = {".htm", ".html", ""}
                        Dim titles As List(Of String) = Ui.Answer(DialogResult.OK, "",
@@ -52,7 +41,7 @@ Public Class SpecialOperationTests
                            Assert.True(File.Exists(strFile & "l.bak"))
                        Next
 
-                       SpecialOperationUi.Drop(files.Select(Function(x) x & "l").ToArray())
+                       Ui.Drop(f.ListViewFiles, files.Select(Function(x) x & "l").ToArray())
                        Assert.Equal(3, rows().Count)
 
                        For Each r As ListViewItem In rows()
@@ -92,10 +81,7 @@ Public Class SpecialOperationTests
                            f.ListViewDir.Items.Add(New ListViewItem({(f.ListViewDir.Items.Count + 1).ToString, Path.Combine(strDir, strName), "", "", "", "", "", ""}))
                        Next
                        f.CheckBox1_2.Checked = True
-                       ' The button's click (Mono leaves the tab page of a form shown modeless hidden, so
-                       ' PerformClick would not reach it).
-                       Dim click As Action = Sub() GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f.ButtonRun_1, {EventArgs.Empty})
-                       Assert.Equal(1, Ui.Answer(DialogResult.Yes, "", click).Count)
+                       Assert.Equal(1, Ui.Answer(DialogResult.Yes, "", Sub() Ui.Raise(f.ButtonRun_1, "OnClick", EventArgs.Empty)).Count)
                        Assert.Empty(Directory.GetFiles(strDir))
                        Assert.All(f.ListViewDir.Items.Cast(Of ListViewItem), Sub(r) Assert.Equal("ゴミ箱に移動", r.SubItems(2).Text))
                    Finally

@@ -67,6 +67,17 @@ Friend Module Ui
         Return titles
     End Function
 
+    ''' <summary>Raises a control's own event as the system does, through its OnXxx (a click, a
+    ''' column click, a drop).</summary>
+    Public Sub Raise(ByVal ctl As Control, ByVal strOn As String, ByVal e As EventArgs)
+        ctl.GetType().GetMethod(strOn, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance, Nothing, {e.GetType()}, Nothing).Invoke(ctl, {e})
+    End Sub
+
+    ''' <summary>Drops paths on a control as the shell does.</summary>
+    Public Sub Drop(ByVal ctl As Control, ParamArray paths() As String)
+        Raise(ctl, "OnDragDrop", New DragEventArgs(New DataObject(DataFormats.FileDrop, paths), 0, 0, 0, DragDropEffects.Copy, DragDropEffects.Copy))
+    End Sub
+
     ''' <summary>A new empty folder for a test's files.</summary>
     Public Function NewFolder() As String
         Dim strPath As String = Path.Combine(Path.GetTempPath(), "tss-test-" & Guid.NewGuid().ToString("N"))
