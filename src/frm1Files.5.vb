@@ -218,7 +218,7 @@ Partial Public Class frm1Files
             '除外フォルダ
             For intExclusion As Integer = 0 To G_TssStr_ExclusionFolderRun.Count - 1
                 If G_TssStr_ExclusionFolderRun(intExclusion) = G_TssStr_True Then
-                    If strFolderName.IndexOf(G_TssStr_ExclusionFolderName(intExclusion).ToString, StringComparison.OrdinalIgnoreCase) <> -1 Then
+                    If strFolderName.Replace("/", "\").IndexOf(G_TssStr_ExclusionFolderName(intExclusion).ToString.Replace("/", "\"), StringComparison.OrdinalIgnoreCase) <> -1 Then
                         strFile = ""
                         Exit For
                     End If
@@ -337,7 +337,7 @@ Partial Public Class frm1Files
                     '除外フォルダ
                     For intExclusion As Integer = 0 To G_TssStr_ExclusionFolderRun.Count - 1
                         If G_TssStr_ExclusionFolderRun(intExclusion) = G_TssStr_True Then
-                            If strFolderName.IndexOf(G_TssStr_ExclusionFolderName(intExclusion).ToString, StringComparison.OrdinalIgnoreCase) <> -1 Then
+                            If strFolderName.Replace("/", "\").IndexOf(G_TssStr_ExclusionFolderName(intExclusion).ToString.Replace("/", "\"), StringComparison.OrdinalIgnoreCase) <> -1 Then
                                 strFile = ""
                                 Exit For
                             End If

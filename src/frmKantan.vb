@@ -30,6 +30,7 @@ Public Class frmKantan
             G_TssInt_EncodingMode1_MetaOption = 0
             G_TssInt_EncodingMode1_MetaMode = IIf(RadioButtonHtml.Checked, 1, 0)
             G_TssBle_Kantan = True
+            mdlMain_TssBar_TextEncodingPut(frm1Files.TssBar_LabelTextEnc.Text, frm1Files.TssBar_LabelEncMode.Text)
             Me.Close()
         Catch ex As Exception
             Call mdlMain_Error(Me, ex, frmProcesName)

@@ -19,10 +19,12 @@ Public Class FileListTests
 
     <Fact>
     Public Sub SubfolderAndExclusionOptionsLeaveFilesOut()
-        FileList.Test(AddressOf AddWithOptions, True)
+        FileList.Test(AddressOf AddWithOptions, True, False)
     End Sub
 
     Private Sub AddWithOptions(ByVal f As frm1Files, ByVal strDir As String)
+        Directory.CreateDirectory(Path.Combine(strDir, "sub", "deep"))
+        File.WriteAllText(Path.Combine(strDir, "sub", "deep", "d.txt"), "d")
         G_TssStr_FilesOption_SubFolderAdd = G_TssStr_False
         Ui.Drop(f.ListViewFiles, strDir)
         Assert.Equal(4, f.ListViewFiles.Items.Count)
