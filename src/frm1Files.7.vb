@@ -353,81 +353,81 @@ Partial Public Class frm1Files
 
     Private Sub ContextMenuStripFile_PreviewKeyDown(sender As Object, e As PreviewKeyDownEventArgs) Handles ContextMenuStripFile.PreviewKeyDown
         If e.Shift = False And e.KeyCode = System.Windows.Forms.Keys.T Then
-            ' The menu is hidden before the handler runs, so any message box or dialog it opens is
-            ' not covered by the menu. Only Shift is tested, so Ctrl or Alt with the same letter
-            ' triggers the same action. Shift selects the backup or selected-files variant of each
-            ' letter.
-            ContextMenuStripFile.Hide() : Call ConMenu_FileTssOpen_Click(sender, e)
+            ' The item's own click runs after the key is handled and closes the menu, so any message
+            ' box or dialog it opens has the keyboard. Only Shift is tested, so Ctrl or Alt with the
+            ' same letter triggers the same action. Shift selects the backup or selected-files variant
+            ' of each letter.
+            BeginInvoke(New MethodInvoker(AddressOf ConMenu_FileTssOpen.PerformClick))
         End If
         If e.Shift = False And e.KeyCode = System.Windows.Forms.Keys.N Then
-            ContextMenuStripFile.Hide() : Call ConMenu_FileNotePadOpen_Click(sender, e)
+            BeginInvoke(New MethodInvoker(AddressOf ConMenu_FileNotePadOpen.PerformClick))
         End If
         If e.Shift = False And e.KeyCode = System.Windows.Forms.Keys.A Then
-            ContextMenuStripFile.Hide() : Call ConMenu_FileRelationOpen_Click(sender, e)
+            BeginInvoke(New MethodInvoker(AddressOf ConMenu_FileRelationOpen.PerformClick))
         End If
         If e.Shift = False And e.KeyCode = System.Windows.Forms.Keys.P Then
-            ContextMenuStripFile.Hide() : Call ConMenu_FileUserApp1Open_Click(sender, e)
+            BeginInvoke(New MethodInvoker(AddressOf ConMenu_FileUserApp1Open.PerformClick))
         End If
         If e.Shift = False And e.KeyCode = System.Windows.Forms.Keys.R Then
-            ContextMenuStripFile.Hide() : Call ConMenu_FileUserApp2Open_Click(sender, e)
+            BeginInvoke(New MethodInvoker(AddressOf ConMenu_FileUserApp2Open.PerformClick))
         End If
         If e.Shift = False And e.KeyCode = System.Windows.Forms.Keys.F Then
-            ContextMenuStripFile.Hide() : Call ConMenu_FolderOpen_Click(sender, e)
+            BeginInvoke(New MethodInvoker(AddressOf ConMenu_FolderOpen.PerformClick))
         End If
 
         If e.Shift = True And e.KeyCode = System.Windows.Forms.Keys.T Then
-            ContextMenuStripFile.Hide() : Call ConMenu_BakFileTssOpen_Click(sender, e)
+            BeginInvoke(New MethodInvoker(AddressOf ConMenu_BakFileTssOpen.PerformClick))
         End If
         If e.Shift = True And e.KeyCode = System.Windows.Forms.Keys.N Then
-            ContextMenuStripFile.Hide() : Call ConMenu_BakFileNotePadOpen_Click(sender, e)
+            BeginInvoke(New MethodInvoker(AddressOf ConMenu_BakFileNotePadOpen.PerformClick))
         End If
         If e.Shift = True And e.KeyCode = System.Windows.Forms.Keys.A Then
-            ContextMenuStripFile.Hide() : Call ConMenu_BakFileRelationOpen_Click(sender, e)
+            BeginInvoke(New MethodInvoker(AddressOf ConMenu_BakFileRelationOpen.PerformClick))
         End If
         If e.Shift = True And e.KeyCode = System.Windows.Forms.Keys.P Then
-            ContextMenuStripFile.Hide() : Call ConMenu_BakFileUserApp1Open_Click(sender, e)
+            BeginInvoke(New MethodInvoker(AddressOf ConMenu_BakFileUserApp1Open.PerformClick))
         End If
         If e.Shift = True And e.KeyCode = System.Windows.Forms.Keys.R Then
-            ContextMenuStripFile.Hide() : Call ConMenu_BakFileUserApp2Open_Click(sender, e)
+            BeginInvoke(New MethodInvoker(AddressOf ConMenu_BakFileUserApp2Open.PerformClick))
         End If
 
-        If e.Shift = True And e.KeyCode = System.Windows.Forms.Keys.W Then
-            ContextMenuStripFile.Hide() : Call ConMenu_WinMerge_Click(sender, e)
+        If e.Shift = False And e.KeyCode = System.Windows.Forms.Keys.W Then
+            BeginInvoke(New MethodInvoker(AddressOf ConMenu_WinMerge.PerformClick))
         End If
 
         If e.Shift = False And e.KeyCode = System.Windows.Forms.Keys.B Then
-            ContextMenuStripFile.Hide() : Call ConMenu_AllBackup_Click(sender, e)
+            BeginInvoke(New MethodInvoker(AddressOf ConMenu_AllBackup.PerformClick))
         End If
         If e.Shift = True And e.KeyCode = System.Windows.Forms.Keys.B Then
-            ContextMenuStripFile.Hide() : Call ConMenu_SelectBackup_Click(sender, e)
+            BeginInvoke(New MethodInvoker(AddressOf ConMenu_SelectBackup.PerformClick))
         End If
 
         If e.Shift = False And e.KeyCode = System.Windows.Forms.Keys.U Then
-            ContextMenuStripFile.Hide() : Call ConMenu_AllRestoration_Click(sender, e)
+            BeginInvoke(New MethodInvoker(AddressOf ConMenu_AllRestoration.PerformClick))
         End If
         If e.Shift = True And e.KeyCode = System.Windows.Forms.Keys.U Then
-            ContextMenuStripFile.Hide() : Call ConMenu_SelectRestoration_Click(sender, e)
+            BeginInvoke(New MethodInvoker(AddressOf ConMenu_SelectRestoration.PerformClick))
         End If
 
         If e.Shift = False And e.KeyCode = System.Windows.Forms.Keys.E Then
-            ContextMenuStripFile.Hide() : Call ConMenu_Export_Click(sender, e)
+            BeginInvoke(New MethodInvoker(AddressOf ConMenu_Export.PerformClick))
         End If
         If e.Shift = False And e.KeyCode = System.Windows.Forms.Keys.I Then
-            ContextMenuStripFile.Hide() : Call ConMenu_Inport_Click(sender, e)
+            BeginInvoke(New MethodInvoker(AddressOf ConMenu_Inport.PerformClick))
         End If
         ' Delete acts only without Shift.
         If e.Shift = False And e.KeyCode = System.Windows.Forms.Keys.Delete Then
-            ContextMenuStripFile.Hide() : Call ConMenu_SelectListClear_Click(sender, e)
+            BeginInvoke(New MethodInvoker(AddressOf ConMenu_SelectListClear.PerformClick))
         End If
 
         If e.Shift = False And e.KeyCode = System.Windows.Forms.Keys.O Then
-            ContextMenuStripFile.Hide() : Call ConMenu_ChkAllOn_Click(sender, e)
+            BeginInvoke(New MethodInvoker(AddressOf ConMenu_ChkAllOn.PerformClick))
         End If
         If e.Shift = False And e.KeyCode = System.Windows.Forms.Keys.Z Then
-            ContextMenuStripFile.Hide() : Call ConMenu_ChkAllOff_Click(sender, e)
+            BeginInvoke(New MethodInvoker(AddressOf ConMenu_ChkAllOff.PerformClick))
         End If
         If e.Shift = False And e.KeyCode = System.Windows.Forms.Keys.X Then
-            ContextMenuStripFile.Hide() : Call ConMenu_ChkAllOnXor_Click(sender, e)
+            BeginInvoke(New MethodInvoker(AddressOf ConMenu_ChkAllOnXor.PerformClick))
         End If
 
     End Sub

@@ -391,6 +391,45 @@ Partial Public Class frm2StringSet
 
     End Sub
 
+    ''' <summary>
+    ''' パターンリストの右クリックメニュー：表示したキーでその項目を実行する（メニューを閉じてから）
+    ''' </summary>
+    Private Sub ContextMenuStripPattern_PreviewKeyDown(sender As Object, e As PreviewKeyDownEventArgs) Handles ContextMenuStripPattern.PreviewKeyDown
+        If e.Shift = False And e.KeyCode = System.Windows.Forms.Keys.I Then
+            BeginInvoke(New MethodInvoker(AddressOf ToolStrip_RowInsert.PerformClick))
+        End If
+        If e.Shift = False And e.KeyCode = System.Windows.Forms.Keys.F Then
+            BeginInvoke(New MethodInvoker(AddressOf ToolStrip_RowCopy.PerformClick))
+        End If
+        If e.Shift = False And e.KeyCode = System.Windows.Forms.Keys.D Then
+            BeginInvoke(New MethodInvoker(AddressOf ToolStrip_RowDelete.PerformClick))
+        End If
+        If e.Shift = False And e.KeyCode = System.Windows.Forms.Keys.U Then
+            BeginInvoke(New MethodInvoker(AddressOf ToolStrip_UNDO.PerformClick))
+        End If
+        If e.Shift = False And e.KeyCode = System.Windows.Forms.Keys.R Then
+            BeginInvoke(New MethodInvoker(AddressOf ToolStrip_REDO.PerformClick))
+        End If
+        If e.Shift = False And e.KeyCode = System.Windows.Forms.Keys.C Then
+            BeginInvoke(New MethodInvoker(AddressOf ToolStrip_PatternCopyOne.PerformClick))
+        End If
+        If e.Shift = False And e.KeyCode = System.Windows.Forms.Keys.O Then
+            BeginInvoke(New MethodInvoker(AddressOf ToolStrip_PatternCopy.PerformClick))
+        End If
+        If e.Shift = False And e.KeyCode = System.Windows.Forms.Keys.P Then
+            BeginInvoke(New MethodInvoker(AddressOf ToolStrip_PatternInsert.PerformClick))
+        End If
+        If e.Shift = False And e.KeyCode = System.Windows.Forms.Keys.T Then
+            BeginInvoke(New MethodInvoker(AddressOf ToolStrip_PatternUpdate.PerformClick))
+        End If
+        If e.Shift = False And e.KeyCode = System.Windows.Forms.Keys.E Then
+            BeginInvoke(New MethodInvoker(AddressOf ToolStrip_PatternExp.PerformClick))
+        End If
+        If e.Shift = False And e.KeyCode = System.Windows.Forms.Keys.M Then
+            BeginInvoke(New MethodInvoker(AddressOf ToolStrip_PatternImp.PerformClick))
+        End If
+    End Sub
+
     Private Sub ToolStrip_RowInsert_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonPatternNew.Click, ToolStrip_RowInsert.Click
 
         Dim strProcesName As String = "検索と置換のパターンリストに行を追加"

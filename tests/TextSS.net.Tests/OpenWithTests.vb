@@ -50,4 +50,28 @@ Public Class OpenWithTests
                    Assert.Equal("old", File.ReadAllText(strCopy))
                End Sub)
     End Sub
+
+    ''' <summary>W on the file list's open menu runs ファイルとバックアップをWinMergeで比較する: the program set
+    ''' as WinMerge is started with the selected file and its backup.</summary>
+    <Fact>
+    Public Sub MenuKeyWComparesTheFileWithItsBackup()
+        FileList.Test(AddressOf CompareByKey, False)
+    End Sub
+
+    Private Sub CompareByKey(ByVal f As frm1Files, ByVal strDir As String)
+        Dim strWinMerge As String = G_TssStr_WinMerge
+        G_TssStr_WinMerge = Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "../../../../../stubs/host/notepad.exe"))
+        Try
+            Ui.Drop(f.ListViewFiles, strDir)
+            f.ListViewFiles.Items(0).Selected = True
+            Dim strFile As String = f.ListViewFiles.Items(0).SubItems(2).Text.Replace(vbCrLf, "")
+            Dim strLine As String = OpenWithOutput.FirstLine(Sub()
+                                                                 Ui.Raise(f.ConMenu_WinMerge.Owner, "OnPreviewKeyDown", New PreviewKeyDownEventArgs(Keys.W))
+                                                                 Application.DoEvents()
+                                                             End Sub)
+            Assert.Equal("notepad.exe """ & strFile & """ """ & strFile & ".bak""", strLine)
+        Finally
+            G_TssStr_WinMerge = strWinMerge
+        End Try
+    End Sub
 End Class

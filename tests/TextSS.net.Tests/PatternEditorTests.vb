@@ -29,7 +29,8 @@ Public Class PatternEditorTests
             Sub(f)
                 strList = f.ComboBoxTextList.Text
                 StringSetEditor.TwoRows(f)
-                f.ToolStrip_RowCopy.PerformClick()
+                Ui.Raise(f.ContextMenuStripPattern, "OnPreviewKeyDown", New PreviewKeyDownEventArgs(Keys.F)) ' F on the open row menu: 行の複写
+                Application.DoEvents()
                 f.TextBoxSearch.Text = "x"
                 f.ButtonPatternUp.PerformClick()
                 f.ListViewPattern.Items(0).Selected = True
