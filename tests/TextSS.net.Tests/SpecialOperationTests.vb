@@ -56,9 +56,7 @@ Public Class SpecialOperationTests
                        G_TssStr_DelCleConfirmation = saved(1)
                        G_TssStr_FilesMultiThreading = saved(2)
                        ' The run adds a result column, as a replace does; the list's clear removes it.
-                       Do While f.ListViewFiles.Columns.Count > 7
-                           f.ListViewFiles.Columns.RemoveAt(f.ListViewFiles.Columns.Count - 1)
-                       Loop
+                       ReplaceRun.RemoveResultColumns(f)
                    End Try
                End Sub)
     End Sub
