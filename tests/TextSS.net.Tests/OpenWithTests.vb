@@ -3,6 +3,9 @@ Friend Module OpenWithOutput
     Private Declare Function dup Lib "libc" (ByVal fd As Integer) As Integer
     Private Declare Function dup2 Lib "libc" (ByVal fd As Integer, ByVal fd2 As Integer) As Integer
 
+    ''' <summary>stubs/host, the stand-ins for the Windows programs the actions start.</summary>
+    Public ReadOnly StandIns As String = Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "../../../../../stubs/host"))
+
     ''' <summary>Runs the action with standard output sent to a file; returns the first line written there.</summary>
     Public Function FirstLine(ByVal action As Action) As String
         Dim strOut As String = Path.Combine(Ui.NewFolder(), "stdout.txt")
@@ -36,8 +39,7 @@ Public Class OpenWithTests
                    File.WriteAllText(strFile, "new")
                    File.WriteAllText(strFile & ".bak", "old")
                    Dim strPath As String = Environment.GetEnvironmentVariable("PATH")
-                   Dim strStandIns As String = Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "../../../../../stubs/host"))
-                   Environment.SetEnvironmentVariable("PATH", strStandIns & ":" & strPath)
+                   Environment.SetEnvironmentVariable("PATH", OpenWithOutput.StandIns & ":" & strPath)
                    Dim strLine As String
                    Try
                        strLine = OpenWithOutput.FirstLine(Sub() ModulePopup_BakFileNotePadOpen(strFile))
@@ -60,7 +62,7 @@ Public Class OpenWithTests
 
     Private Sub CompareByKey(ByVal f As frm1Files, ByVal strDir As String)
         Dim strWinMerge As String = G_TssStr_WinMerge
-        G_TssStr_WinMerge = Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "../../../../../stubs/host/notepad.exe"))
+        G_TssStr_WinMerge = Path.Combine(OpenWithOutput.StandIns, "notepad.exe")
         Try
             Ui.Drop(f.ListViewFiles, strDir)
             f.ListViewFiles.Items(0).Selected = True

@@ -82,45 +82,36 @@ Public Class ReplaceRunTests
     ''' screen is back at rest.</summary>
     <Fact>
     Public Sub RunWithEndMusicPlaysItAndEndsAtRest()
-        Ui.Run(Sub()
-                   Dim f As frm1Files = Ui.Files()
-                   Dim frm3 As frm3Beginning = Global.TextSS.net.My.MyProject.Forms.frm3Beginning
-                   Dim strDir As String = Ui.NewFolder()
-                   Dim strFile As String = Path.Combine(strDir, "m.html")
-                   File.WriteAllText(strFile, "<meta charset=""utf-8"">りんご apple" & vbLf)
-                   Dim strMusic As String = Path.Combine(strDir, "end.wav")
-                   File.WriteAllText(strMusic, "")
-                   ReplaceRun.SetRules({"通常置換", "apple", "pear", "", ""})
-                   Dim strSaved As String = G_TssStr_FinalBGM
-                   G_TssStr_FinalBGM = strMusic
-                   frm3.RadioButtonSave1.Checked = True : G_TssRep_Save = True ' as SubstRun sets it
-                   frm3.RadioButtonConfirm2.Checked = True ' no confirmation of each replacement
-                   Ui.Drop(f.ListViewFiles, strFile)
-                   Try
-                       Dim titles As List(Of String) = Nothing
-                       Dim strLine As String = OpenWithOutput.FirstLine(Sub() titles = Ui.Answer(DialogResult.OK, "", AddressOf f.TssEngine_ReplaceStart))
-                       Assert.Equal("open """ & strMusic & """", strLine)
-                       Assert.Equal(1, titles.Count)
-                       Assert.True(frm3.Enabled)
-                       Assert.Equal("<meta charset=""utf-8"">りんご pear" & vbLf, File.ReadAllText(strFile))
-                   Finally
-                       G_TssStr_FinalBGM = strSaved : G_TssRep_Save = False
-                       f.ListViewFiles.Items.Clear()
-                       ReplaceRun.RemoveResultColumns(f)
-                   End Try
-               End Sub)
+        FileList.Test(AddressOf RunWithEndMusic, False)
+    End Sub
+
+    Private Sub RunWithEndMusic(ByVal f As frm1Files, ByVal strDir As String)
+        Dim frm3 As frm3Beginning = Global.TextSS.net.My.MyProject.Forms.frm3Beginning
+        Dim strFile As String = Path.Combine(strDir, "m.html")
+        File.WriteAllText(strFile, "<meta charset=""utf-8"">りんご apple" & vbLf)
+        Dim strMusic As String = Path.Combine(strDir, "end.wav")
+        File.WriteAllText(strMusic, "")
+        ReplaceRun.SetRules({"通常置換", "apple", "pear", "", ""})
+        Dim strSaved As String = G_TssStr_FinalBGM
+        G_TssStr_FinalBGM = strMusic
+        frm3.RadioButtonSave1.Checked = True : G_TssRep_Save = True ' as SubstRun sets it
+        frm3.RadioButtonConfirm2.Checked = True ' no confirmation of each replacement
+        Ui.Drop(f.ListViewFiles, strFile)
+        Try
+            Dim titles As List(Of String) = Nothing
+            Dim strLine As String = OpenWithOutput.FirstLine(Sub() titles = Ui.Answer(DialogResult.OK, "", AddressOf f.TssEngine_ReplaceStart))
+            Assert.Equal("open """ & strMusic & """", strLine)
+            Assert.Equal(1, titles.Count)
+            Assert.True(frm3.Enabled)
+            Assert.Equal("<meta charset=""utf-8"">りんご pear" & vbLf, File.ReadAllText(strFile))
+        Finally
+            G_TssStr_FinalBGM = strSaved : G_TssRep_Save = False
+        End Try
     End Sub
 End Class
 
 ''' <summary>Sets the run up as frm3Beginning's SubstRun and frm1Files.TssEngine_ReplaceStart do.</summary>
 Friend Module ReplaceRun
-    ''' <summary>Takes off the result columns that a run adds to the file list.</summary>
-    Public Sub RemoveResultColumns(f As frm1Files)
-        Do While f.ListViewFiles.Columns.Count > 7
-            f.ListViewFiles.Columns.RemoveAt(f.ListViewFiles.Columns.Count - 1)
-        Loop
-    End Sub
-
     ''' <summary>Builds the pattern list rows (type, search, replacement, options; a sixth "off"
     ''' leaves the row unchecked) and hands them to the engine as PatternTestAndSet does.</summary>
     Public Sub SetRules(ParamArray rows As String()())

@@ -56,7 +56,9 @@ Public Class SpecialOperationTests
                        G_TssStr_DelCleConfirmation = saved(1)
                        G_TssStr_FilesMultiThreading = saved(2)
                        ' The run adds a result column, as a replace does; the list's clear removes it.
-                       ReplaceRun.RemoveResultColumns(f)
+                       Do While f.ListViewFiles.Columns.Count > 7
+                           f.ListViewFiles.Columns.RemoveAt(f.ListViewFiles.Columns.Count - 1)
+                       Loop
                    End Try
                End Sub)
     End Sub
