@@ -379,7 +379,7 @@ Module AUXbas
                 ' An escape needs two bytes after ESC. An ESC among the last two bytes earns
                 ' nothing and leaves the mode unchanged.
                 If I <= UBound(bytCode) - 2 Then
-                    If bytCode(I + 1) = &H28 And bytCode(I + 1) <= &H42 Then
+                    If bytCode(I + 1) = &H28 And bytCode(I + 2) = &H42 Then
                         Jmode = JISMODE.asci
                         Jwegiht = Jwegiht + SingleByteWeight * 3 * 2
                         I = I + 2
@@ -390,7 +390,7 @@ Module AUXbas
                             Return JUDGEFIX
                         End If
                     End If
-                    If bytCode(I + 1) = &H28 And bytCode(I + 1) <= &H4A Then
+                    If bytCode(I + 1) = &H28 And bytCode(I + 2) = &H4A Then
                         Jmode = JISMODE.roma
                         Jwegiht = Jwegiht + SingleByteWeight * 3 * 2
                         I = I + 2
@@ -398,7 +398,7 @@ Module AUXbas
                             Return JUDGEFIX
                         End If
                     End If
-                    If bytCode(I + 1) = &H28 And bytCode(I + 1) <= &H49 Then
+                    If bytCode(I + 1) = &H28 And bytCode(I + 2) = &H49 Then
                         Jmode = JISMODE.kana
                         Jwegiht = Jwegiht + SingleByteWeight * 3 * 2
                         I = I + 2
@@ -407,7 +407,7 @@ Module AUXbas
                         End If
                     End If
 
-                    If bytCode(I + 1) = &H24 And bytCode(I + 1) <= &H40 Then
+                    If bytCode(I + 1) = &H24 And bytCode(I + 2) = &H40 Then
                         Jmode = JISMODE.kanO
                         Jwegiht = Jwegiht + SingleByteWeight * 3 * 2
                         I = I + 2
@@ -416,7 +416,7 @@ Module AUXbas
                         End If
                     End If
 
-                    If bytCode(I + 1) = &H24 And bytCode(I + 1) <= &H42 Then
+                    If bytCode(I + 1) = &H24 And bytCode(I + 2) = &H42 Then
                         Jmode = JISMODE.kanN
                         Jwegiht = Jwegiht + SingleByteWeight * 3 * 2
                         I = I + 2
@@ -424,7 +424,7 @@ Module AUXbas
                             Return JUDGEFIX
                         End If
                     End If
-                    If bytCode(I + 1) = &H24 And bytCode(I + 1) <= &H44 Then
+                    If bytCode(I + 1) = &H24 And bytCode(I + 2) = &H44 Then
                         Jmode = JISMODE.kanH
                         Jwegiht = Jwegiht + SingleByteWeight * 3 * 2
                         I = I + 2
@@ -601,7 +601,7 @@ Module AUXbas
                 ElseIf count = 1 Then
                     count = count + 1
                     UTF7WegihtCounter = UTF7WegihtCounter + count * Multi_ByteWeight
-                ElseIf count >= 4 And bitCount < 6 And ((InStr(base64Characters, Chr(bytCode(I - 1))) - 1) And mask) = 0 Then
+                ElseIf count >= 4 And bitCount < 6 And ((InStr(1, base64Characters, Chr(bytCode(I - 1)), CompareMethod.Binary) - 1) And mask) = 0 Then
                     count = count + 1
                     UTF7WegihtCounter = UTF7WegihtCounter + count * Multi_ByteWeight
                 End If
