@@ -7,8 +7,9 @@ Public Class TextBoxEnterMark
         MyBase.WndProc(m)
         ' 15 is WM_PAINT; the base paints first, so owner marks land on top.
         If m.Msg = 15 Then
-            Dim g As Graphics = CreateGraphics()
-            RaiseEvent Painted(Me, New PaintEventArgs(g, New Rectangle()))
+            Using g As Graphics = CreateGraphics()
+                RaiseEvent Painted(Me, New PaintEventArgs(g, New Rectangle()))
+            End Using
         End If
     End Sub
 
