@@ -268,7 +268,8 @@ Partial Public Class frm1Files
                     mdlMain_ScreenWaitTimer(Me, "フォルダを追加中", True, 0)
                     ListViewFiles.BeginUpdate() '更新の一時中止
                     ButtonFolder_Add(Tstr_c(1), LTarrayList, PfrmProcesName, True, TssStr_EventTime)
-                Catch
+                Catch ex As Exception
+                    mdlMain_Error(Me, ex, PfrmProcesName)
                 End Try
                 ListViewFiles.EndUpdate() '更新の再開 
                 PutFilesCount()

@@ -1,7 +1,7 @@
 #!/usr/bin/env bash
 # Builds TextSS.net and its tests, then runs the tests under Mono in a virtual display.
 # The runner is given the test assembly alone: the program reads its command line (a folder
-# to add, an extension), and a test never waits on the dialog a bad one would open.
+# to add, an extension), and Ui.Files answers the error it reports for that argument.
 set -euo pipefail
 cd "$(dirname "$0")/TextSS.net.Tests"
 dotnet build -nologo -v quiet

@@ -37,11 +37,13 @@ Friend Module Ui
         If err IsNot Nothing Then Throw New Exception(err.Message, err)
     End Sub
 
-    ''' <summary>The program's main form, started once as the program starts it (Load runs).</summary>
+    ''' <summary>The program's main form, started once as the program starts it (Load runs). Load
+    ''' takes the runner's argument, the test assembly, as a folder to add and reports that it is
+    ''' not one; that error dialog is answered.</summary>
     Public Function Files() As frm1Files
         If Not Started Then
             Started = True
-            Global.TextSS.net.My.MyProject.Forms.frm1Files.Show()
+            Answer(DialogResult.OK, "", Sub() Global.TextSS.net.My.MyProject.Forms.frm1Files.Show())
         End If
         Return Global.TextSS.net.My.MyProject.Forms.frm1Files
     End Function
