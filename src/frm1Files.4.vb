@@ -399,7 +399,14 @@ Partial Public Class frm1Files
                     ' reports it.
                     WebView2.CoreWebView2.Navigate(StrFilePath)
                 Else
-                    WebView2.CoreWebView2.NavigateToString(StrHTML)
+                    Try
+                        WebView2.CoreWebView2.NavigateToString(StrHTML)
+                    Catch exSize As ArgumentException
+                        ' Content too large for NavigateToString is shown through a local file.
+                        Dim strTempHTML As String = System.IO.Path.Combine(System.IO.Path.GetTempPath(), "frm1FilesPreview.html")
+                        System.IO.File.WriteAllText(strTempHTML, StrHTML, New UTF8Encoding(True))
+                        WebView2.CoreWebView2.Navigate(strTempHTML)
+                    End Try
                 End If
                 ' Default context menus are turned off again after every navigation.
                 WebView2.CoreWebView2.Settings.AreDefaultContextMenusEnabled = False
@@ -413,9 +420,7 @@ Partial Public Class frm1Files
                     If Pobj_WebBrower.Document Is Nothing Then
                         Pobj_WebBrower.Navigate("about:blank")
                     End If
-                    Pobj_WebBrower.Navigate("about:blank")
-                    Pobj_WebBrower.Document.OpenNew(True)
-                    Pobj_WebBrower.Document.Write(StrHTML)
+                    Pobj_WebBrower.DocumentText = StrHTML
                 End If
                 Try
                     ' A new controller is created on every preview, and the download-control flags
@@ -513,7 +518,7 @@ Partial Public Class frm1Files
     ''' <remarks></remarks>
     Public Sub SelectRow(ByVal bleSetColor As Boolean)
         Try
-            If ListViewFiles.SelectedItems.Count = 0 Then
+            If bleSetColor = True And ListViewFiles.SelectedItems.Count = 0 Then
                 Exit Sub
             End If
 
