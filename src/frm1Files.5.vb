@@ -420,7 +420,7 @@ Partial Public Class frm1Files
                 intAllReady += 1
                 If bleProgressBar = True Then
                     G_WaitMT_Value = intAllReady
-                    G_WaitMT_Max = UBound(arrAllExt)
+                    G_WaitMT_Max = UBound(arrAllExt) + 1
                     My.Application.DoEvents()
                 End If
                 ' Cancelling stops the scan, but the rows accepted so far are still added below.
