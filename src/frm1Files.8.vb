@@ -551,7 +551,7 @@ Partial Public Class frm1Files
 
 		My.Application.DoEvents()
 		Cursor.Current = Cursors.WaitCursor
-		Dim strArrSubAddItem(0) As String
+		Dim strArrSubAddItem() As String = {}
 		Dim intAdd As Int32 = 0
 
 		For i = 0 To ListViewFiles.Items.Count - 1
@@ -572,7 +572,7 @@ Partial Public Class frm1Files
 				Next
 
 				If intAdd < 0 Then
-					If Not intAdd * -1 = UBound(strArrSubAddItem) Then
+					If Not intAdd * -1 = strArrSubAddItem.Length Then
 						ReDim strArrSubAddItem(intAdd * -1 - 1)
 						For x As Int32 = 0 To UBound(strArrSubAddItem)
 							strArrSubAddItem(x) = ""
