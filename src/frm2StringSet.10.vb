@@ -66,6 +66,7 @@ Partial Public Class frm2StringSet
             ' succeeded.
             Me.ListViewPattern.EndUpdate()
         Catch ex As Exception
+            Me.ListViewPattern.EndUpdate()
             Call mdlMain_Error(Me, ex, strProcName)
         End Try
     End Sub
@@ -594,7 +595,7 @@ Partial Public Class frm2StringSet
                 GroupBoxList.Location = New Point(3, 3)
                 ' The list fills the right panel less a margin scaled from 96 DPI. For example,
                 ' width 1000, splitter 300 and 144 DPI give 1000 - 300 - 12 * 1.5 = 682.
-                GroupBoxList.Width = CInt((SplitContainerMain.Size.Width - SplitContainerMain.SplitterDistance) - 12 * Me.CreateGraphics().DpiX / 96)
+                GroupBoxList.Width = CInt((SplitContainerMain.Size.Width - SplitContainerMain.SplitterDistance) - 12 * GetScreenDpiX() / 96)
                 SplitContainerRightUpDown.FixedPanel = FixedPanel.Panel1
                 SplitContainer1.FixedPanel = FixedPanel.Panel1
                 SplitContainerRight.FixedPanel = FixedPanel.Panel1
@@ -611,7 +612,7 @@ Partial Public Class frm2StringSet
                 GroupBoxList.Location = New Point(3, 3)
                 ' The list width is the left panel less a scaled margin. For example, splitter 300
                 ' at 96 DPI gives 300 - 10 = 290.
-                GroupBoxList.Width = CInt((SplitContainerMain.SplitterDistance) - 10 * Me.CreateGraphics().DpiX / 96)
+                GroupBoxList.Width = CInt((SplitContainerMain.SplitterDistance) - 10 * GetScreenDpiX() / 96)
                 SplitContainerRightUpDown.FixedPanel = FixedPanel.Panel1
                 SplitContainer1.FixedPanel = FixedPanel.Panel1
                 SplitContainerRight.FixedPanel = FixedPanel.Panel1
@@ -619,7 +620,7 @@ Partial Public Class frm2StringSet
             End If
             ' The list is narrower than its group box by a scaled margin, and the combo box is 5
             ' pixels narrower still. For example, 290 at 96 DPI gives 276 and 271.
-            ListViewPattern.Width = CInt(GroupBoxList.Width - 14 * Me.CreateGraphics().DpiX / 96)
+            ListViewPattern.Width = CInt(GroupBoxList.Width - 14 * GetScreenDpiX() / 96)
             ComboBoxTextList.Width = ListViewPattern.Width - 5
             ' The resize handler is called with Nothing for both arguments, so it must not use
             ' sender or e.
@@ -629,6 +630,15 @@ Partial Public Class frm2StringSet
         Finally
         End Try
     End Sub
+
+    ''' <summary>
+    ''' 画面の横方向DPIを取得
+    ''' </summary>
+    Private Function GetScreenDpiX() As Single
+        Using g As Graphics = Me.CreateGraphics()
+            Return g.DpiX
+        End Using
+    End Function
 
     ''' <summary>
     ''' The four text boxes share one size and the pattern list has its own. If the size conversion
