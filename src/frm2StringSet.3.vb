@@ -211,9 +211,9 @@ Partial Public Class frm2StringSet
             End If
 
 
-            ' This check needs a selected row in ListViewPattern. With none, SelectedItems(0)
-            ' throws and the handler below reports it.
-            If PatternTestAndSet(ListViewPattern.SelectedItems(0).Index, ListViewPattern.SelectedItems(0).Index, False, WorkErrMsg) = False Then
+            ' This check needs a selected row in ListViewPattern. With none, it is skipped and
+            ' the whole-list check above stands.
+            If ListViewPattern.SelectedItems.Count > 0 AndAlso PatternTestAndSet(ListViewPattern.SelectedItems(0).Index, ListViewPattern.SelectedItems(0).Index, False, WorkErrMsg) = False Then
                 PfrmProcesName = "検索と置換のパターンリストの基本チェック"
                 System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default        '処理待ちカーソルマウスポインタをもとに戻す
                 My.Application.DoEvents()
