@@ -439,6 +439,8 @@ Partial Public Class frm2StringSet
 
         PbleUser_CheckedListBox = True
 
+        Try
+
         Dim intSelected As Integer = objCheckedList.SelectedIndex
 
         If objCheckedList.Tag(intSelected) = "[横ｽｸﾛｰﾙ]" Then
@@ -487,6 +489,8 @@ Partial Public Class frm2StringSet
         ' drops any stale tags.
         ListViewPattern.SelectedItems(0).SubItems(intColTextList).Text = ""
 
+        Dim blnCodePage As Boolean = False
+
         With objCheckedList
 
             For i As Integer = 0 To .Items.Count - 1
@@ -494,12 +498,13 @@ Partial Public Class frm2StringSet
                 ' saved string.
                 If .Tag(i) = "[*]" And .GetItemChecked(i) Then .SetItemChecked(i, False)
                 If .GetItemChecked(i) Then strPattern.Append(.Tag(i))
+                If .Tag(i) = "[16進数入力]" And Not .GetItemChecked(i) Then blnCodePage = True
             Next
 
-            ' The code page tag is appended only when the item just toggled is [16進数入力] and it is
-            ' now unchecked. The combo's Tag value goes inside the brackets, for example
+            ' The code page tag is appended whenever the [16進数入力] item is unchecked. The
+            ' combo's Tag value goes inside the brackets, for example
             ' "[CP_65001]".
-            If .Tag(intSelected) = "[16進数入力]" And Not objCheckedList.GetItemChecked(intSelected) Then
+            If blnCodePage Then
                 strPattern.Append("[CP_")
                 strPattern.Append(objBinCP.Tag(objBinCP.SelectedIndex))
                 strPattern.Append("]")
@@ -509,7 +514,9 @@ Partial Public Class frm2StringSet
 
         ListViewPattern.SelectedItems(0).SubItems(intColTextList).Text = strPattern.ToString
 
-        PbleUser_CheckedListBox = False
+        Finally
+            PbleUser_CheckedListBox = False
+        End Try
 
     End Sub
 

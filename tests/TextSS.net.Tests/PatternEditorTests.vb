@@ -116,6 +116,10 @@ Public Class PatternEditorTests
                 a.ButtonBinCnv.PerformClick()
                 a.ButtonBinPaste.PerformClick()
                 Assert.Equal("あ", f.TextBoxSubst.Text)
+                ' Another flag toggled on the replace side keeps its code page.
+                f.CheckedListBoxSubst.SetItemChecked(0, True)
+                f.CheckedListBoxSubst.SelectedIndex = 0
+                Assert.Equal("[横ｽｸﾛｰﾙ][CP_65001]", f.ListViewPattern.SelectedItems(0).SubItems(7).Text)
                 ' The replace side is now read as UTF-8 text, no longer as hex.
                 f.TextBoxSearch.Text = "b"
                 f.ComboBoxBinCp.SelectedIndex = f.ComboBoxBinCp.Tag.IndexOf("65001")
