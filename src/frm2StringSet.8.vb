@@ -91,24 +91,28 @@ Partial Public Class frm2StringSet
                 Case 2  '2=[標準関連付けで開く]
                     System.Diagnostics.Process.Start(Chr(34) & strFil & Chr(34))
                 Case 3  '3=[ユーザー指定アプリケーション１で開く]
-                    ' The returns in cases 3 and 4 come after the file is written but before it is
-                    ' added to the delete list at the end.
+                    ' The returns in cases 3 and 4 come after the file is written, so each adds
+                    ' the file to the delete list before returning.
                     If G_TssStr_RclickUserApp1 = "" Then
                         MsgBox("ユーザー指定のアプリケーション１が設定されていません。", MsgBoxStyle.Exclamation, G_Title & PfrmProcesName)
+                        G_TssStr_CannotDeletefile.Add(strFil)
                         Return
                     End If
                     If System.IO.File.Exists(G_TssStr_RclickUserApp1) = False Then
                         MsgBox("ユーザー指定のアプリケーション１が存在しません。", MsgBoxStyle.Exclamation, G_Title & PfrmProcesName)
+                        G_TssStr_CannotDeletefile.Add(strFil)
                         Return
                     End If
                     System.Diagnostics.Process.Start(G_TssStr_RclickUserApp1, Chr(34) & strFil & Chr(34))
                 Case 4  '4=[ユーザー指定アプリケーション２で開く]
                     If G_TssStr_RclickUserApp2 = "" Then
                         MsgBox("ユーザー指定のアプリケーション２が設定されていません。", MsgBoxStyle.Exclamation, G_Title & PfrmProcesName)
+                        G_TssStr_CannotDeletefile.Add(strFil)
                         Return
                     End If
                     If System.IO.File.Exists(G_TssStr_RclickUserApp2) = False Then
                         MsgBox("ユーザー指定のアプリケーション２が存在しません。", MsgBoxStyle.Exclamation, G_Title & PfrmProcesName)
+                        G_TssStr_CannotDeletefile.Add(strFil)
                         Return
                     End If
                     System.Diagnostics.Process.Start(G_TssStr_RclickUserApp2, Chr(34) & strFil & Chr(34))
