@@ -954,8 +954,10 @@ Public Class frm3Beginning
         Dim ss2 As Single
 
         'ラインの設定
-        ss1 = Me.CreateGraphics.DpiX / 96
-        ss2 = Me.CreateGraphics.DpiY / 96
+        Dim grpDpi As Graphics = Me.CreateGraphics
+        ss1 = grpDpi.DpiX / 96
+        ss2 = grpDpi.DpiY / 96
+        grpDpi.Dispose()
 
         With TextBoxForward
             .Location = New Point(6, 15 * ss2)
