@@ -75,7 +75,7 @@ Public Class frmAssist
                     Me.TextBoxAfter.Text = ""
                     MsgBox(ErrMsgBoxStr, MsgBoxStyle.Exclamation, G_Title & PfrmProcesName)
                 Else
-                    Dim byt(Outstr.Length \ 2) As Byte
+                    Dim byt(Outstr.Length \ 2 - 1) As Byte
                     For i = 0 To Outstr.Length - 1 Step 2
                         ' Each pair is parsed as a hex literal, e.g. "E3" gives 227, and stored at
                         ' index i \ 2.
