@@ -130,7 +130,9 @@ Partial Public Class frmOption
             LabelStartFrequencyTotal.Text = G_TssInt_StartFrequencyTotal.ToString
 
             'DPIの表示
-            LabelDPIxy.Text = Me.CreateGraphics().DpiX.ToString & ":" & Me.CreateGraphics().DpiY.ToString
+            Using g As Graphics = Me.CreateGraphics()
+                LabelDPIxy.Text = g.DpiX.ToString & ":" & g.DpiY.ToString
+            End Using
 
             'タイトル表示
             LabelTitleTime.Text = G_TssInt_TitleTime.ToString("###,##0")
