@@ -37,9 +37,9 @@ Partial Public Class frmOption
             Dim I As Integer = objList.SelectedItems(0).Index
             objList.Items(I).Remove()
             ' The item just above the removed one is then selected, but only when its index is
-            ' above zero.
+            ' zero or above.
             I = I - 1
-            If I > 0 Then
+            If I >= 0 Then
                 objList.Items(I).Selected = True
             End If
 
@@ -72,7 +72,7 @@ Partial Public Class frmOption
         frmProcesName = strName
         Try
 
-            Dim F As New OpenFileDialog()
+            Using F As New OpenFileDialog()
 
             F.FileName = ""
             F.InitialDirectory = G_TssStr_FolderPosition_FlsFile
@@ -84,6 +84,7 @@ Partial Public Class frmOption
                 ' Multiselect is off, so FileNames(0) is the one chosen file.
                 objForm.Text = F.FileNames(0)
             End If
+            End Using
 
         Catch ex As System.Exception
             Call mdlMain_Error(Me, ex, frmProcesName)
@@ -182,10 +183,12 @@ Partial Public Class frmOption
     ''' </summary>
     Public Sub AllSplitterResize()
         On Error Resume Next
-        Dim sx As Single = 96.0! / Me.CreateGraphics().DpiX
+        Dim g As Graphics = Me.CreateGraphics()
+        Dim sx As Single = 96.0! / g.DpiX
         ' Scales the 13 px button top for the screen DPI. At 144 DPI, sy is about 0.667, and
         ' CShort(13 * sy) rounds 8.67 to 9.
-        Dim sy As Single = 96.0! / Me.CreateGraphics().DpiY
+        Dim sy As Single = 96.0! / g.DpiY
+        g.Dispose()
         With Me.GroupBox5
             .Location = New Point(5, 3)
             ' The top group fills the first panel, leaving a 5 px margin on each side. For
@@ -210,7 +213,7 @@ Partial Public Class frmOption
             Me.ListViewExclusionFile.Size = New Size(.Width - (Me.ListViewExclusionFile.Left * 2), .Height - (Me.ListViewExclusionFile.Top) - 5)
 
             Me.ButtonExclusionFileDel.Location = New Point(.Width - Me.ButtonExclusionFileDel.Width - 5, CShort(13 * sy))
-            Me.ButtonExclusionFileIns.Location = New Point(.Width - Me.ButtonExclusionFileIns.Width - Me.ButtonExclusionFileIns.Width - 10, CShort(13 * sy))
+            Me.ButtonExclusionFileIns.Location = New Point(.Width - Me.ButtonExclusionFileDel.Width - Me.ButtonExclusionFileIns.Width - 10, CShort(13 * sy))
         End With
     End Sub
     Private Sub SplitContainer1_SplitterMoved(ByVal sender As System.Object, ByVal e As System.Windows.Forms.SplitterEventArgs) Handles SplitContainer1.SplitterMoved
