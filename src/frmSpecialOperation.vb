@@ -173,7 +173,7 @@ Public Class frmSpecialOperation
 
                 'サブフォルダを対象にするか判定
                 If (CheckBox1_1.Checked = True) Then
-                    PstrFilename = System.IO.Directory.GetFiles(Pfolder_Dialog.SelectedPath, strExtFile, System.IO.SearchOption.AllDirectories)
+                    PstrFilename = mdlFileIO_GetFilesSkipDenied(Pfolder_Dialog.SelectedPath, strExtFile)
                 Else
                     PstrFilename = System.IO.Directory.GetFiles(Pfolder_Dialog.SelectedPath, strExtFile, System.IO.SearchOption.TopDirectoryOnly)
                 End If
@@ -216,6 +216,8 @@ Public Class frmSpecialOperation
                             End If
                         End If
                     Next
+
+                    If (Not Path.GetExtension(PstrFiles).Equals(Path.GetExtension(strExtFile), StringComparison.OrdinalIgnoreCase)) Then PstrFiles = ""
 
                     G_WaitMT_Value = intI
                     G_WaitMT_Max = PstrFilename.Length
@@ -388,7 +390,7 @@ Public Class frmSpecialOperation
     Private Sub ButtonFolder_1_Click(sender As Object, e As EventArgs) Handles ButtonFolder_1.Click
 
         ' A three-character extension pattern in Directory.GetFiles also matches longer extensions
-        ' that start with it, such as .bakx.
+        ' that start with it, such as .bakx; AddFolder keeps only the files whose extension is .bak.
         Call AddFolder("*.bak", G_TssStr_FolderPosition_SP1)
 
     End Sub
@@ -637,7 +639,7 @@ Public Class frmSpecialOperation
             Dim Rct As New Rectangle(Px, Py, Pw, Ph)
 
             Dim BrushBack As SolidBrush
-            If e.State = DrawItemState.Selected Then
+            If (e.State And DrawItemState.Selected) = DrawItemState.Selected Then
                 ' タブが選択された状態
                 BrushBack = New SolidBrush(SystemColors.Highlight)
             Else
@@ -645,6 +647,7 @@ Public Class frmSpecialOperation
                 BrushBack = New SolidBrush(SystemColors.Control)
             End If
             e.Graphics.FillRectangle(BrushBack, Rct)
+            BrushBack.Dispose()
 
             '文字の表示
             Dim PstringData() As String = {"拡張子の置換", "バックアップの削除"}
@@ -652,7 +655,7 @@ Public Class frmSpecialOperation
 
             Dim PdrawFont As Font = CType(sender, TabControl).Font
             Dim BrushText As SolidBrush
-            If e.State = DrawItemState.Selected Then
+            If (e.State And DrawItemState.Selected) = DrawItemState.Selected Then
                 ' タブが選択された状態
                 BrushText = New SolidBrush(SystemColors.HighlightText)
             Else
@@ -666,6 +669,7 @@ Public Class frmSpecialOperation
 
             ' テキストの表示
             e.Graphics.DrawString(PstringData(e.Index), PdrawFont, BrushText, PpointData(e.Index))
+            BrushText.Dispose()
         Catch ex As Exception
             'デザイナでの表示中にエラーになるため
         End Try

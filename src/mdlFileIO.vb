@@ -1139,6 +1139,21 @@ Module mdlFileIO
     End Sub
 
     ''' <summary>
+    ''' Lists the files matching strPattern in strFolder and all its subfolders, as
+    ''' SearchOption.AllDirectories does, but leaves out a subfolder that may not be read.
+    ''' </summary>
+    Public Function mdlFileIO_GetFilesSkipDenied(ByVal strFolder As String, ByVal strPattern As String) As String()
+        Dim lstFiles As New List(Of String)(Directory.GetFiles(strFolder, strPattern, SearchOption.TopDirectoryOnly))
+        For Each strSub As String In Directory.GetDirectories(strFolder)
+            Try
+                lstFiles.AddRange(mdlFileIO_GetFilesSkipDenied(strSub, strPattern))
+            Catch ex As UnauthorizedAccessException
+            End Try
+        Next
+        Return lstFiles.ToArray()
+    End Function
+
+    ''' <summary>
     ''' Resolves a shortcut through the late-bound WScript.Shell COM object, which needs Option
     ''' Strict Off. On success the ByRef argument is replaced by the target path; if a COM call
     ''' throws, the argument keeps its original value.
