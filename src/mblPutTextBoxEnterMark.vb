@@ -33,7 +33,9 @@ Module mblPutTextBoxEnterMark
                 Dim pnt2 As Point
                 ' intFind counts within the visible slice, so intIchi is added back.
                 pnt2 = .GetPositionFromCharIndex(intIchi + intFind)
-                .CreateGraphics().DrawString("↓", .Font, SystemBrushes.Highlight, CSng(pnt2.X - .Font.Height / 2), pnt2.Y)
+                Using g As Graphics = .CreateGraphics()
+                    g.DrawString("↓", .Font, SystemBrushes.Highlight, CSng(pnt2.X - .Font.Height / 2), pnt2.Y)
+                End Using
 
                 ' Step past the match so the same CRLF is not found again.
                 intFind = intFind + 1
