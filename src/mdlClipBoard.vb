@@ -78,7 +78,7 @@ Module mdlClipBoard
             End If
 
             'データー文字列末尾タブを除去
-            strText3 = strText3.Substring(0, strText3.Length - 1)
+            If strText3 <> "" Then strText3 = strText3.Substring(0, strText3.Length - 1)
             ' Every row, the last one included, ends with CRLF.
             strText &= strText3 & vbCrLf
 
