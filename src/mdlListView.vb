@@ -79,16 +79,16 @@ Module mdlListView
         G_Head_Files_State.Text = "ステータス"
         ' The width scales from the 96 DPI baseline, so at 120 DPI this column is 100 * 1.25 = 125
         ' pixels wide. The check, No and file name columns stay at fixed pixel widths.
-        G_Head_Files_State.Width = 100 * (frm1Files.CreateGraphics.DpiX / 96)
+        G_Head_Files_State.Width = 100 * (mdlListView_GetDpiX() / 96)
 
         G_Head_Files_Backup.Text = "ﾊﾞｯｸｱｯﾌﾟ日時"
-        G_Head_Files_Backup.Width = 150 * (frm1Files.CreateGraphics.DpiX / 96)
+        G_Head_Files_Backup.Width = 150 * (mdlListView_GetDpiX() / 96)
 
         G_Head_Files_CodePage.Text = "コードページ"
-        G_Head_Files_CodePage.Width = 160 * (frm1Files.CreateGraphics.DpiX / 96)
+        G_Head_Files_CodePage.Width = 160 * (mdlListView_GetDpiX() / 96)
 
         G_Head_Files_CrLf.Text = "改行"
-        G_Head_Files_CrLf.Width = 70 * (frm1Files.CreateGraphics.DpiX / 96)
+        G_Head_Files_CrLf.Width = 70 * (mdlListView_GetDpiX() / 96)
 
         ' The order in this array fixes the subitem index of each column for rows added to this
         ' list.
@@ -172,14 +172,14 @@ Module mdlListView
         G_Head_ExclusionFolder_Run.Width = 20
 
         G_Head_ExclusionFolder_Name.Text = "フォルダ"
-        G_Head_ExclusionFolder_Name.Width = 720 * (frm1Files.CreateGraphics.DpiX / 96)
+        G_Head_ExclusionFolder_Name.Width = 720 * (mdlListView_GetDpiX() / 96)
 
         'ファイルヘッダー属性設定
         G_Head_ExclusionFile_Run.Text = ""
         G_Head_ExclusionFile_Run.Width = 20
 
         G_Head_ExclusionFile_Name.Text = "ファイル"
-        G_Head_ExclusionFile_Name.Width = 720 * (frm1Files.CreateGraphics.DpiX / 96)
+        G_Head_ExclusionFile_Name.Width = 720 * (mdlListView_GetDpiX() / 96)
 
         colItem = {G_Head_ExclusionFolder_Run, G_Head_ExclusionFolder_Name}
         objListView_Folder.Columns.AddRange(colItem)
@@ -208,13 +208,13 @@ Module mdlListView
 
         'ヘッダー属性設定
         G_Head_Option_EncodingList_CodePage.Text = "CodePage"
-        G_Head_Option_EncodingList_CodePage.Width = 100 * (frm1Files.CreateGraphics.DpiX / 96)
+        G_Head_Option_EncodingList_CodePage.Width = 100 * (mdlListView_GetDpiX() / 96)
 
         G_Head_Option_EncodingList_WebName.Text = "WebName"
-        G_Head_Option_EncodingList_WebName.Width = 200 * (frm1Files.CreateGraphics.DpiX / 96)
+        G_Head_Option_EncodingList_WebName.Width = 200 * (mdlListView_GetDpiX() / 96)
 
         G_Head_Option_EncodingList_DisplayName.Text = "EncodingName"
-        G_Head_Option_EncodingList_DisplayName.Width = 400 * (frm1Files.CreateGraphics.DpiX / 96)
+        G_Head_Option_EncodingList_DisplayName.Width = 400 * (mdlListView_GetDpiX() / 96)
 
         colItem = {G_Head_Option_EncodingList_CodePage, G_Head_Option_EncodingList_WebName, G_Head_Option_EncodingList_DisplayName}
         objListView.Columns.AddRange(colItem)
@@ -327,6 +327,12 @@ Module mdlListView
 
         Return ""
 
+    End Function
+
+    Private Function mdlListView_GetDpiX() As Single
+        Using g As System.Drawing.Graphics = frm1Files.CreateGraphics()
+            Return g.DpiX
+        End Using
     End Function
 
 End Module
