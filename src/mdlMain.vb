@@ -685,7 +685,7 @@ Module mdlMain
         End If
 
         ' キーにバインドされた値を取り出します
-        Dim cnma As String = CStr(regCommand.GetValue(""))
+        Dim cnma As String = CStr(regCommand.GetValue("", ""))
         ' キーを閉じます
         regCommand.Close()
 
@@ -716,6 +716,7 @@ Module mdlMain
 
         Try
             frm1Files.TabPage1.Controls.Remove(Pobj_WebBrower)
+            If Pobj_WebBrower IsNot Nothing Then Pobj_WebBrower.Dispose()
         Catch ex As Exception
 
         End Try
