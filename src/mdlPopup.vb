@@ -484,14 +484,14 @@ Module mdlPopup
 
                             '*** フォーム操作反映 ***
                             My.Application.DoEvents()
-                            ' Counts data rows only. The header is not included in the exported
-                            ' line total.
-                            intCountI += 1
-
                             '*** キャンセルされた場合処理終了 ***
                             If Gble_WaitBarCansel = True Then
                                 Exit For
                             End If
+
+                            ' Counts data rows only. The header is not included in the exported
+                            ' line total.
+                            intCountI += 1
 
                         End If
 
@@ -554,7 +554,7 @@ Module mdlPopup
                             ' Only column 0 (ON/OFF) and column 2 (file path) are used, the same
                             ' order the export writes them in, so at least three fields are
                             ' required.
-                            Dim strFileTemp() As String = line.Split(",")
+                            Dim strFileTemp() As String = ModulePopup_SplitCsvLine(line)
                             If strFileTemp.Length >= 3 Then
 
                                 intArrI += 1
@@ -595,6 +595,27 @@ Module mdlPopup
         End Try
 
     End Sub
+    ''' <summary>
+    ''' CSV行を分割（引用符内のカンマは区切りとしない）
+    ''' </summary>
+    Private Function ModulePopup_SplitCsvLine(strLine As String) As String()
+        Dim lstFields As New List(Of String)
+        Dim sbField As New StringBuilder()
+        Dim bleInQuote As Boolean = False
+        For Each c As Char In strLine
+            If c = """"c Then
+                bleInQuote = Not bleInQuote
+                sbField.Append(c)
+            ElseIf c = ","c AndAlso Not bleInQuote Then
+                lstFields.Add(sbField.ToString)
+                sbField.Length = 0
+            Else
+                sbField.Append(c)
+            End If
+        Next
+        lstFields.Add(sbField.ToString)
+        Return lstFields.ToArray()
+    End Function
     ''' <summary>
     ''' 右クリック処理：選択しているファイルをファイルリストから削除
     ''' </summary>
