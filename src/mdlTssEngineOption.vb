@@ -77,9 +77,9 @@ Module mdlTssEngineOption
             regRegOpt = regRegOpt + System.Text.RegularExpressions.RegexOptions.IgnoreCase
         End If
         ' In wildcard mode Singleline is the default, so . also matches a newline, and [WC単一行]
-        ' turns that off.
+        ' or [ECMAScript] turns that off.
         If strType = "ﾜｲﾙﾄﾞｶｰﾄﾞ" Then
-            If strSearchOpt.IndexOf("[WC単一行]") = -1 Then
+            If strSearchOpt.IndexOf("[WC単一行]") = -1 AndAlso strSearchOpt.IndexOf("[ECMAScript]") = -1 Then
                 'MultiLine 2
                 'Singleline 16
                 regRegOpt = regRegOpt + System.Text.RegularExpressions.RegexOptions.Singleline
@@ -1198,9 +1198,9 @@ Module mdlTssEngineOption
             strWkTText = System.Text.RegularExpressions.Regex.Replace(strWkTText, ",\n", ",")
             strWkTText = System.Text.RegularExpressions.Regex.Replace(strWkTText, "\n", ",")
             strWkTText = System.Text.RegularExpressions.Regex.Replace(strWkTText, ",+", ",")
-            ' Only input that was empty to begin with reaches this check. Input holding only
-            ' spaces or comments leaves ",", which becomes "" below. Split then returns one empty
-            ' item, reported as item 1 not being two digits, even when bleBkankOk is True.
+            strWkTText = System.Text.RegularExpressions.Regex.Replace(strWkTText, "^,", "")
+            ' Input that was empty, or held only spaces or comments, reaches this check once the
+            ' leading separator is dropped above.
             If strWkTText.Length = 0 Then
                 If bleBkankOk = False Then
                     strError = strMode + "に16進数データが入力されていません。"
@@ -1210,8 +1210,8 @@ Module mdlTssEngineOption
                 Exit Sub
             End If
             If strWkTText.Substring(strWkTText.Length - 1, 1) = "," Then strWkTText = strWkTText.Substring(0, strWkTText.Length - 1)
-            ' A leading separator, as from a first line that starts with a space, gives an empty
-            ' first item. That item also fails the two-digit check as item 1.
+            ' A leading separator, as from a first line that starts with a space, was dropped
+            ' above, so it gives no empty first item.
             Dim arr() As String = Split(strWkTText, ",")
             Dim intK As Integer = 0
             sbl.Length = 0
@@ -1225,6 +1225,7 @@ Module mdlTssEngineOption
                             strFinally = 2
                             Exit Sub
                         End If
+                        Byte.Parse(arr(intK), System.Globalization.NumberStyles.AllowHexSpecifier)
                         sbl.Append(arr(intK))
                     Next
                     strOutByte = sbl.ToString

@@ -19,6 +19,9 @@ Public Class PatternCheckTests
                            {"False", "通常置換", "", "", "", "", ""},
                            {"True", "ﾊﾞｲﾅﾘｰ", "", "E3 81 82", "41", "[16進数入力][CP_932]", "[16進数入力][CP_932]"})
                    Assert.Equal("OK", Check(f, -1, 5))
+                   ' Hex on a line that starts with a space.
+                   SetRows(f, {"True", "ﾊﾞｲﾅﾘｰ", "", " E3 81 82", "41", "[16進数入力][CP_932]", "[16進数入力][CP_932]"})
+                   Assert.Equal("OK", Check(f, -1, 0))
                    SetRows(f, {"True", "通常置換", "", "", "", "", ""})
                End Sub)
     End Sub
@@ -39,6 +42,8 @@ Public Class PatternCheckTests
                    Assert.Same(f.TextBoxSubst, objFocus)
                    SetRows(f, Plain, {"True", "ﾊﾞｲﾅﾘｰ", "", "E3 8", "", "[16進数入力][CP_932]", ""})
                    Assert.Equal(strRow2 & "『検索する文字列』の 2 番目が2桁ではありません。", Check(f, -1, 1))
+                   SetRows(f, Plain, {"True", "ﾊﾞｲﾅﾘｰ", "", "E3 8G", "", "[16進数入力][CP_932]", ""})
+                   Assert.Equal(strRow2 & "『検索する文字列』の 2 番目が16進数データではありません。", Check(f, -1, 1))
                    ' The first faulty row of the list wins, a binary rule before a text rule too.
                    SetRows(f, Plain, {"True", "ﾊﾞｲﾅﾘｰ", "", "E3 81", "4", "[16進数入力][CP_932]", "[16進数入力][CP_932]"}, {"True", "通常置換", "", "", "x", "", ""})
                    Assert.Equal(strRow2 & "『置換する文字列』の 1 番目が2桁ではありません。", Check(f, -1, 2))
