@@ -110,7 +110,7 @@ Partial Public Class frm1Files
         For intEx As Integer = 0 To arrExtension.Count - 1
             arrAllPath = Nothing
             If G_TssStr_FilesOption_SubFolderAdd = G_TssStr_True Then
-                arrAllPath = Directory.GetFiles(strFile, arrExtension(intEx).ToString, SearchOption.AllDirectories)
+                arrAllPath = mdlFileIO_GetFilesSkipDenied(strFile, arrExtension(intEx).ToString)
             Else
                 arrAllPath = Directory.GetFiles(strFile, arrExtension(intEx).ToString, SearchOption.TopDirectoryOnly)
             End If
