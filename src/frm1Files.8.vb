@@ -250,7 +250,7 @@ Partial Public Class frm1Files
 			e.Bounds.X + 3, e.Bounds.Y + 3,
 			e.Bounds.Width - 6, e.Bounds.Height - 6)
 			Dim backBrush As Brush
-			If (e.State = DrawItemState.Selected) Then
+			If (e.State And DrawItemState.Selected) = DrawItemState.Selected Then
 				'選択されているタブの背景
 				backBrush = New SolidBrush(SystemColors.Highlight)
 			Else
@@ -267,7 +267,7 @@ Partial Public Class frm1Files
 			}
 			Dim fntTab As Font = DirectCast(sender, TabControl).Font
 			Dim foreBrush As Brush
-			If (e.State = DrawItemState.Selected) Then
+			If (e.State And DrawItemState.Selected) = DrawItemState.Selected Then
 				'選択されているタブの文字
 				foreBrush = New SolidBrush(SystemColors.HighlightText)
 			Else
