@@ -218,31 +218,30 @@ Partial Public Class frm2StringSet
 
         G_TssRep_Screen = False
 
-        Dim testA As String = PfrmTssBarComment
-        Dim testB As Object = Nothing
-        Dim testC As Integer = 0
+        Dim strMessage As String = PfrmTssBarComment
+        Dim objFocus As Object = Nothing
+        Dim intRow As Integer = 0
 
-        ' testA, testB and testC are filled by the check. testA is the message, testB is the
-        ' control to focus, and testC is the 1-based row number.
-        If mdlTssEngine_VerificationStringPatternList12(testA, testB, testC, strBefore) = False Then
+        ' The check fills in the message, the control to focus and the 1-based row number.
+        If mdlTssEngine_VerificationStringPatternList12(strMessage, objFocus, intRow, strBefore) = False Then
 
             Cursor.Current = System.Windows.Forms.Cursors.Default
             ' The default cursor is restored only on this failure path. DoEvents lets it repaint
             ' before the message box opens.
             My.Application.DoEvents()
 
-            strErrorMsg = "パターンリストの行：" & testC.ToString() & "　" & testA
+            strErrorMsg = "パターンリストの行：" & intRow.ToString() & "　" & strMessage
 
             If blePutErrorMsg Then
-                TssBar_PutMessage(testA, Color.Red)
+                TssBar_PutMessage(strMessage, Color.Red)
                 'パターンリスト行
-                ListViewPattern.Items(testC - 1).Selected = True
+                ListViewPattern.Items(intRow - 1).Selected = True
 
                 MsgBox(strErrorMsg, MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, G_Title & PfrmProcesName)
 
-                ' testB is an Object, so Focus is called late-bound.
-                If Not testB Is Nothing Then
-                    testB.Focus()
+                ' objFocus is an Object, so Focus is called late-bound.
+                If Not objFocus Is Nothing Then
+                    objFocus.Focus()
                 End If
             End If
 
