@@ -684,13 +684,13 @@ Module mdlTssEngine
         For intCnt As Integer = intStart To intEnd
 
             If intCnt >= 0 Then
-                Dim itiii As Object = objList.Items(intCnt)
+                Dim objRow As Object = objList.Items(intCnt)
 
                 ' A single-row range is taken even when its check box is off; negative indexes
                 ' are skipped.
-                If (itiii.Checked = True Or intStart = intEnd) Then
+                If (objRow.Checked = True Or intStart = intEnd) Then
 
-                    strGetCombo = itiii.SubItems(2).Text
+                    strGetCombo = objRow.SubItems(2).Text
 
                     Select Case strGetCombo
 
@@ -701,10 +701,10 @@ Module mdlTssEngine
                             ReDim Preserve TRreg_StringPatternList1_RegOpt(TRstr_StringPatternList1_Index.Count)
 
                             TRreg_StringPatternList1_RegOpt(TRstr_StringPatternList1_Index.Count) = RegexOptions.None
-                            Dim strSearch As String = itiii.SubItems(4).Text
-                            Dim strSubst As String = itiii.SubItems(5).Text
-                            Dim strSearchOpt As String = itiii.SubItems(6).Text
-                            Dim strSubstOpt As String = itiii.SubItems(7).Text
+                            Dim strSearch As String = objRow.SubItems(4).Text
+                            Dim strSubst As String = objRow.SubItems(5).Text
+                            Dim strSearchOpt As String = objRow.SubItems(6).Text
+                            Dim strSubstOpt As String = objRow.SubItems(7).Text
 
                             mdlTssEngineOption_OptionEx_Set(strSearchOpt, strSubstOpt, TRreg_StringPatternList1_RegOpt(TRstr_StringPatternList1_Index.Count), strGetCombo)
 
@@ -781,7 +781,7 @@ Module mdlTssEngine
 
                             TRstr_StringPatternList1_Index.Add((intCnt + 1).ToString)
                             TRstr_StringPatternList1_Type.Add(strGetCombo)
-                            TRstr_StringPatternList1_Comment.Add(itiii.SubItems(3).Text)
+                            TRstr_StringPatternList1_Comment.Add(objRow.SubItems(3).Text)
                             TRstr_StringPatternList1_Search.Add(strSearch)
                             TRstr_StringPatternList1_Subst.Add(strSubst)
                             TRstr_StringPatternList1_SearchOpt.Add(strSearchOpt)
@@ -791,9 +791,9 @@ Module mdlTssEngine
 
                             TRstr_StringPatternList2_Index.Add((intCnt + 1).ToString)
                             TRstr_StringPatternList2_Type.Add(strGetCombo)
-                            TRstr_StringPatternList2_Comment.Add(itiii.SubItems(3).Text)
-                            TRstr_StringPatternList2_SearchOpt.Add(itiii.SubItems(6).Text)
-                            TRstr_StringPatternList2_SubstOpt.Add(itiii.SubItems(7).Text)
+                            TRstr_StringPatternList2_Comment.Add(objRow.SubItems(3).Text)
+                            TRstr_StringPatternList2_SearchOpt.Add(objRow.SubItems(6).Text)
+                            TRstr_StringPatternList2_SubstOpt.Add(objRow.SubItems(7).Text)
 
                             TRstr_StringPatternList2_Search.Add("")
                             TRstr_StringPatternList2_Subst.Add("")
@@ -808,7 +808,7 @@ Module mdlTssEngine
                             ' "", so the search conversion always runs for a new row.
                             If TRstr_StringPatternList2_Result(intTRstrPatternList_Cnt2) = "" Then
                                 Dim intCodePage_Search As Integer = 0
-                                Dim strGetCombo_CP As String = itiii.SubItems(6).Text
+                                Dim strGetCombo_CP As String = objRow.SubItems(6).Text
 
                                 If strGetCombo_CP.IndexOf("[CP_") >= 0 Then
 
@@ -824,9 +824,9 @@ Module mdlTssEngine
                                 ' The list item is passed ByRef, so VB copies the hex text
                                 ' produced for the search string back into
                                 ' TRstr_StringPatternList2_Search after the call.
-                                mdlTssEngineOption_16TextToByte(itiii.SubItems(4).Text, _
+                                mdlTssEngineOption_16TextToByte(objRow.SubItems(4).Text, _
                                                                 TRstr_StringPatternList2_Search(intTRstrPatternList_Cnt2), _
-                                                                itiii.SubItems(6).Text, _
+                                                                objRow.SubItems(6).Text, _
                                                                 intCodePage_Search, _
                                                                 TRstr_StringPatternList2_Result(intTRstrPatternList_Cnt2), _
                                                                 TRstr_StringPatternList2_Finally(intTRstrPatternList_Cnt2), _
@@ -838,7 +838,7 @@ Module mdlTssEngine
                             ' after the search conversion.
                             If TRstr_StringPatternList2_Result(intTRstrPatternList_Cnt2) = "" Then
                                 Dim intCodePage_Subst As Integer = 0
-                                Dim strGetCombo_CP As String = itiii.SubItems(7).Text
+                                Dim strGetCombo_CP As String = objRow.SubItems(7).Text
 
                                 If strGetCombo_CP.IndexOf("[CP_") >= 0 Then
 
@@ -848,9 +848,9 @@ Module mdlTssEngine
 
                                 End If
 
-                                mdlTssEngineOption_16TextToByte(itiii.SubItems(5).Text, _
+                                mdlTssEngineOption_16TextToByte(objRow.SubItems(5).Text, _
                                                                 TRstr_StringPatternList2_Subst(intTRstrPatternList_Cnt2), _
-                                                                itiii.SubItems(7).Text, _
+                                                                objRow.SubItems(7).Text, _
                                                                 intCodePage_Subst, _
                                                                 TRstr_StringPatternList2_Result(intTRstrPatternList_Cnt2), _
                                                                 TRstr_StringPatternList2_Finally(intTRstrPatternList_Cnt2), _
@@ -860,8 +860,8 @@ Module mdlTssEngine
                             End If
 
 
-                            TRstr_StringPatternList2_SearchLog.Add(itiii.SubItems(4).Text)
-                            TRstr_StringPatternList2_SubstLog.Add(itiii.SubItems(5).Text)
+                            TRstr_StringPatternList2_SearchLog.Add(objRow.SubItems(4).Text)
+                            TRstr_StringPatternList2_SubstLog.Add(objRow.SubItems(5).Text)
 
                             Dim valueSearchTRT As String = ""
                             Dim valueSubstTRT As String = ""
