@@ -950,35 +950,35 @@ Public Class frm3Beginning
         'エラーを無視して続行
         On Error Resume Next
 
-        Dim ss1 As Single
-        Dim ss2 As Single
+        Dim sngScaleX As Single
+        Dim sngScaleY As Single
 
         'ラインの設定
         Dim grpDpi As Graphics = Me.CreateGraphics
-        ss1 = grpDpi.DpiX / 96
-        ss2 = grpDpi.DpiY / 96
+        sngScaleX = grpDpi.DpiX / 96
+        sngScaleY = grpDpi.DpiY / 96
         grpDpi.Dispose()
 
         With TextBoxForward
-            .Location = New Point(6, 15 * ss2)
+            .Location = New Point(6, 15 * sngScaleY)
             ' The width leaves a margin of 6 on each side. The height takes the pane size minus
             ' the top offset and a gap. With a SplitterDistance of 87 and a top of 15, this gives
             ' 87 - 15 - 5 = 67.
             .Size = New Size(SplitContainer2.Width - .Left * 2, SplitContainer2.SplitterDistance - .Top - 5)
         End With
         With TextBoxSearch
-            .Location = New Point(6, 15 * ss2)
+            .Location = New Point(6, 15 * sngScaleY)
             .Size = New Size(SplitContainer2.Width - .Left * 2, SplitContainer2.Height - SplitContainer2.SplitterDistance - .Top - 10)
         End With
 
         With TextBoxBack
-            .Location = New Point(6, 15 * ss2)
+            .Location = New Point(6, 15 * sngScaleY)
             ' The same rule applies to the lower splitter: with a distance of 103, the height is
             ' 103 - 15 - 5 = 83.
             .Size = New Size(SplitContainer3.Width - .Left * 2, SplitContainer3.SplitterDistance - .Top - 5)
         End With
         With TextBoxSubst
-            .Location = New Point(6, 15 * ss2)
+            .Location = New Point(6, 15 * sngScaleY)
             .Size = New Size(SplitContainer3.Width - .Left * 2, SplitContainer3.Height - SplitContainer3.SplitterDistance - .Top - 10)
         End With
     End Sub
