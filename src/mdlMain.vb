@@ -685,28 +685,28 @@ Module mdlMain
         End If
 
         ' キーにバインドされた値を取り出します
-        Dim cnma As String = CStr(regCommand.GetValue("", ""))
+        Dim strCommand As String = CStr(regCommand.GetValue("", ""))
         ' キーを閉じます
         regCommand.Close()
 
         ' 前後に""が置かれている場合は、取り除く
-        Dim cnma2 As String = ""
+        Dim strProgram As String = ""
         Dim fFlg As Boolean = False
 
         ' Quotes toggle an in-quotes flag and are dropped, and the first space outside quotes ends
         ' the path. For example "\"C:\Tool\tool.exe\" \"%1\"" gives C:\Tool\tool.exe, and
         ' "tool.exe %1" gives tool.exe.
-        For i As Integer = 0 To cnma.Length - 1
-            If cnma.Substring(i, 1) = """" Then
+        For i As Integer = 0 To strCommand.Length - 1
+            If strCommand.Substring(i, 1) = """" Then
                 If fFlg Then fFlg = False Else fFlg = True
             Else
-                If fFlg = False And cnma.Substring(i, 1) = " " Then Exit For
+                If fFlg = False And strCommand.Substring(i, 1) = " " Then Exit For
 
-                cnma2 = cnma2 & cnma.Substring(i, 1)
+                strProgram = strProgram & strCommand.Substring(i, 1)
             End If
         Next
 
-        Return cnma2
+        Return strProgram
     End Function
 
     ''' <summary>
