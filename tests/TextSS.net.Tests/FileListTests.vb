@@ -1,5 +1,5 @@
 ''' <summary>
-''' The main window's file-list jobs (issue 9), run with multi-threading on and off where the job
+''' The main window's file-list jobs, run with multi-threading on and off where the job
 ''' has both paths.
 ''' </summary>
 Public Class FileListTests
