@@ -71,6 +71,9 @@ Partial Public Class frm2StringSet
                     sw.Write(TextBoxTestAns.Text)
                 End Using
             End Try
+            '終了処理で削除するファイル名をArrayListに追加(ArrayListでないと複雑な処理になる)
+            ' It is added before the program is chosen, so the early returns below leave no file behind.
+            G_TssStr_CannotDeletefile.Add(strFil)
 
             Dim blnOK As Boolean
             blnOK = False
@@ -91,34 +94,26 @@ Partial Public Class frm2StringSet
                 Case 2  '2=[標準関連付けで開く]
                     System.Diagnostics.Process.Start(Chr(34) & strFil & Chr(34))
                 Case 3  '3=[ユーザー指定アプリケーション１で開く]
-                    ' The returns in cases 3 and 4 come after the file is written, so each adds
-                    ' the file to the delete list before returning.
                     If G_TssStr_RclickUserApp1 = "" Then
                         MsgBox("ユーザー指定のアプリケーション１が設定されていません。", MsgBoxStyle.Exclamation, G_Title & PfrmProcesName)
-                        G_TssStr_CannotDeletefile.Add(strFil)
                         Return
                     End If
                     If System.IO.File.Exists(G_TssStr_RclickUserApp1) = False Then
                         MsgBox("ユーザー指定のアプリケーション１が存在しません。", MsgBoxStyle.Exclamation, G_Title & PfrmProcesName)
-                        G_TssStr_CannotDeletefile.Add(strFil)
                         Return
                     End If
                     System.Diagnostics.Process.Start(G_TssStr_RclickUserApp1, Chr(34) & strFil & Chr(34))
                 Case 4  '4=[ユーザー指定アプリケーション２で開く]
                     If G_TssStr_RclickUserApp2 = "" Then
                         MsgBox("ユーザー指定のアプリケーション２が設定されていません。", MsgBoxStyle.Exclamation, G_Title & PfrmProcesName)
-                        G_TssStr_CannotDeletefile.Add(strFil)
                         Return
                     End If
                     If System.IO.File.Exists(G_TssStr_RclickUserApp2) = False Then
                         MsgBox("ユーザー指定のアプリケーション２が存在しません。", MsgBoxStyle.Exclamation, G_Title & PfrmProcesName)
-                        G_TssStr_CannotDeletefile.Add(strFil)
                         Return
                     End If
                     System.Diagnostics.Process.Start(G_TssStr_RclickUserApp2, Chr(34) & strFil & Chr(34))
             End Select
-            '終了処理で削除するファイル名をArrayListに追加(ArrayListでないと複雑な処理になる)
-            G_TssStr_CannotDeletefile.Add(strFil)
         Catch ex As Exception
             Call mdlMain_Error(Me, ex, PfrmProcesName)
         End Try
